@@ -1,5 +1,5 @@
 Option Strict On
-Imports NORLETEC_Message_Box.NORLETECMsgBox
+Imports ACI_Message_Box.ACIMsgBox
 Imports eRCM_Kernel.eRCM_KernelControl
 Imports System.IO
 Imports Microsoft.Win32
@@ -41,7 +41,7 @@ Partial Public Class MainForm
         ' The value must be exactly the string "1". The dialog result is not checked, so samples
         ' are copied whenever the value differs.
         If Not Object.Equals(regKey.GetValue("LicenseAccept"), "1") Then
-            My.Forms.PromptDialog.ShowDialog(Me)
+            My.Forms.LicenseForm.ShowDialog(Me)
             CopySampleFiles()
         End If
         regKey.Close()
@@ -59,10 +59,10 @@ Partial Public Class MainForm
 
         Dim k As Integer
         For k = 1 To 10
-            ReportHelpers.Controls(k).NORLETEC_Only(17.58177)
+            ReportHelpers.Controls(k).ACI_Only(17.58177)
 
             'Added to turn on Pin Revision by Degrees.
-            ReportHelpers.Controls(k).NORLETEC_SetPinRevUserDegree(5)
+            ReportHelpers.Controls(k).ACI_SetPinRevUserDegree(5)
         Next
 
         With ReportHelpers.Layout
@@ -103,7 +103,7 @@ Partial Public Class MainForm
         Dim sourceDir As String
         Dim targetDir As String
 
-        Dim msg As New NORLETEC_Message_Box.NORLETECMsgBox
+        Dim msg As New ACI_Message_Box.ACIMsgBox
 
         files(0) = "TestFile.epf2"
         files(1) = "Unit #1.rvf"
@@ -137,7 +137,7 @@ Partial Public Class MainForm
     Private Sub OpenReportFile(ByVal extension As String, ByVal descriptor As String)
 
         Dim commandText As String
-        Dim msg As New NORLETEC_Message_Box.NORLETECMsgBox
+        Dim msg As New ACI_Message_Box.ACIMsgBox
 
         ' Argument 0 is the program path. Only the first user argument is read.
         If Environment.GetCommandLineArgs.Count > 1 Then
@@ -149,7 +149,7 @@ Partial Public Class MainForm
                 commandText = Path.GetFullPath(commandText)
 
                 If Not File.Exists(commandText) Then
-                    commandText = ReportHelpers.Controls(1).NORLETEC_InternetCleanup(commandText)
+                    commandText = ReportHelpers.Controls(1).ACI_InternetCleanup(commandText)
                 End If
 
                 If File.Exists(commandText) Then
@@ -197,19 +197,19 @@ Partial Public Class MainForm
         UnitConvertFuelRate.ReturnUnit = "SCF/HR"
 
         ' Each default (14.7 psiA, 60 deg F) lies inside the Min/Max range set below.
-        My.Forms.BaseConditionsForm.UnitConvertAtmPress.QuickSet(14.7, UnitConversion.UnitTypeEnum.TypeAbsPressure, "psiA", "psiA", "#####0.000", Color.PeachPuff)
+        My.Forms.StationConfigForm.UnitConvertAtmPress.QuickSet(14.7, UnitConversion.UnitTypeEnum.TypeAbsPressure, "psiA", "psiA", "#####0.000", Color.PeachPuff)
 
-        My.Forms.BaseConditionsForm.UnitConvertBasePress.QuickSet(14.7, UnitConversion.UnitTypeEnum.TypeAbsPressure, "psiA", "psiA", "#####0.000", Color.PeachPuff)
+        My.Forms.StationConfigForm.UnitConvertBasePress.QuickSet(14.7, UnitConversion.UnitTypeEnum.TypeAbsPressure, "psiA", "psiA", "#####0.000", Color.PeachPuff)
 
-        My.Forms.BaseConditionsForm.UnitConvertBaseTemp.QuickSet(60, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", "deg F", "#####0.000", Color.PeachPuff)
-        My.Forms.BaseConditionsForm.UnitConvertAtmPress.Min = 5
-        My.Forms.BaseConditionsForm.UnitConvertAtmPress.Max = 20
+        My.Forms.StationConfigForm.UnitConvertBaseTemp.QuickSet(60, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", "deg F", "#####0.000", Color.PeachPuff)
+        My.Forms.StationConfigForm.UnitConvertAtmPress.Min = 5
+        My.Forms.StationConfigForm.UnitConvertAtmPress.Max = 20
 
-        My.Forms.BaseConditionsForm.UnitConvertBasePress.Min = 5
-        My.Forms.BaseConditionsForm.UnitConvertBasePress.Max = 20
+        My.Forms.StationConfigForm.UnitConvertBasePress.Min = 5
+        My.Forms.StationConfigForm.UnitConvertBasePress.Max = 20
 
-        My.Forms.BaseConditionsForm.UnitConvertBaseTemp.Min = 0
-        My.Forms.BaseConditionsForm.UnitConvertBaseTemp.Max = 100
+        My.Forms.StationConfigForm.UnitConvertBaseTemp.Min = 0
+        My.Forms.StationConfigForm.UnitConvertBaseTemp.Max = 100
     End Sub
 
     Private Sub InitializeRowData()
@@ -219,8 +219,8 @@ Partial Public Class MainForm
         For i = 0 To Grid1.RowCount - 1
             ' Points needs an entry for every grid row. Intervals has 7 slots (0 to 6) and Data is
             ' 50 × 11.
-            ReportHelpers.Points(i).Intervals = New Single(6) {}
-            ReportHelpers.Points(i).Data = New Object(49, 10) {}
+            ReportHelpers.Points(i).Values = New Single(6) {}
+            ReportHelpers.Points(i).Cells = New Object(49, 10) {}
         Next
 
         ' Upper bound 10 gives 11 labels. Index 0 is unused because the loops run from 1 to 10.
@@ -308,7 +308,7 @@ Partial Public Class MainForm
 
     Private Sub OnBeforeUpdate(ByVal sender As Object, ByVal e As wyDay.Controls.BeforeArgs) Handles AutomaticUpdater1.BeforeInstalling
 
-        Dim msg As New NORLETEC_Message_Box.NORLETECMsgBox
+        Dim msg As New ACI_Message_Box.ACIMsgBox
         Dim ct As String = ReportHelpers.Resources.GetString("sUpdateWarning")
         ' Answering No cancels the install and keeps the application running.
         If msg.Display(ct, vbYesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo"), "") = MsgBoxResult.No Then
@@ -358,7 +358,7 @@ Partial Public Class MainForm
     Private Sub ShowBaseConditions()
 
         ' unit conversion page setup
-        My.Forms.BaseConditionsForm.ShowDialog(Me)
+        My.Forms.StationConfigForm.ShowDialog(Me)
 
         ' Change units combobox default
         ListBox1.Items.Clear()

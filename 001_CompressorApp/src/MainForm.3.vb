@@ -36,14 +36,14 @@ Partial Public Class MainForm
                 If (.Item(1, a - 1).Value <> "") Then
                     ReportHelpers.CurrentPage = a
                     ' Inputs are stored in psiG and deg F whatever units are on display.
-                    ReportHelpers.Points(a).SuctionPressure = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(1, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
-                    ReportHelpers.Points(a).DischargePressure = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(2, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
-                    ReportHelpers.Points(a).Temperatures(1) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(3, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Temperatures(2) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(4, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Temperatures(3) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(5, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Temperatures(4) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(6, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Temperatures(5) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(7, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Temperatures(6) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(8, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).X = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(1, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
+                    ReportHelpers.Points(a).Y = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(2, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
+                    ReportHelpers.Points(a).Values(1) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(3, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).Values(2) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(4, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).Values(3) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(5, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).Values(4) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(6, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).Values(5) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(7, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).Values(6) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(8, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
                 End If
             Next a
         End With
@@ -63,7 +63,7 @@ Partial Public Class MainForm
         Next a
         With ListBox1
             For a = 1 To .Items.Count
-                If IO.File.Exists(ReportHelpers.Layout.Units(a).FileName) Then
+                If IO.File.Exists(ReportHelpers.Layout.Labels(a).Key) Then
                     ReportHelpers.PageCount = ReportHelpers.PageCount + 1
                     ReportHelpers.PageDirty(a) = True
                 End If
@@ -95,7 +95,7 @@ Partial Public Class MainForm
                 For a = 1 To .Items.Count
                     ' This is the same existence test used to count PageCount, so the steps match
                     ' the progress bar maximum.
-                    If IO.File.Exists(ReportHelpers.Layout.Units(a).FileName) Then
+                    If IO.File.Exists(ReportHelpers.Layout.Labels(a).Key) Then
                         If ReportHelpers.SelectedIndex < 10 Then
                             Call CalculateUnitPerformance(a, b)
                         Else

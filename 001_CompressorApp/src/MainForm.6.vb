@@ -1,5 +1,5 @@
 Imports UnitConversion
-Imports NORLETEC_Message_Box
+Imports ACI_Message_Box
 Imports System.IO
 
 Partial Public Class MainForm
@@ -31,7 +31,7 @@ Partial Public Class MainForm
             For i = 1 To .NumberOfCylinders
                 ' Omitted cylinders are skipped; both side arrays are checked for each kept
                 ' cylinder.
-                If Not .NORLETEC_CylindersOmitted(i) Then
+                If Not .ACI_CylindersOmitted(i) Then
                     If .HECylinderInfo(i, 137) > maxValue Then
                         maxValue = .HECylinderInfo(i, 137)
                     End If
@@ -175,34 +175,34 @@ Partial Public Class MainForm
                 compartmentLoss = 0
 
                 For cylinder = 1 To .NumberOfCylinders
-                    If .NORLETEC_CylinderStage(cylinder) = stage Then
+                    If .ACI_CylinderStage(cylinder) = stage Then
                         ' Both cylinder sides' column 130 values are weighted by the stage's
                         ' column 119 factor.
-                        cylinderLoad = (.HECylinderInfo(cylinder, 130) + .CECylinderInfo(cylinder, 130)) * .StageInfo(.NORLETEC_CylinderStage(cylinder), 119)
+                        cylinderLoad = (.HECylinderInfo(cylinder, 130) + .CECylinderInfo(cylinder, 130)) * .StageInfo(.ACI_CylinderStage(cylinder), 119)
 
                         gasLoad = gasLoad + cylinderLoad
 
                         ' Efficiencies always come from Controls(1), whatever index is. A cylinder
                         ' value of exactly 1 means the frame efficiency is used instead.
-                        If ReportHelpers.Controls(1).NORLETEC_CylinderMechEffCyl(cylinder) = 1 Then
-                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(1).NORLETEC_FrameMechEff
+                        If ReportHelpers.Controls(1).ACI_CylinderMechEffCyl(cylinder) = 1 Then
+                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(1).ACI_FrameMechEff
                         Else
-                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(1).NORLETEC_CylinderMechEffCyl(cylinder)
+                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(1).ACI_CylinderMechEffCyl(cylinder)
                         End If
 
-                        tensionLoss = tensionLoss + ((.HECylinderInfo(cylinder, 132) + .CECylinderInfo(cylinder, 132)) * .StageInfo(.NORLETEC_CylinderStage(cylinder), 125))
-                        compartmentLoss = compartmentLoss + ((.HECylinderInfo(cylinder, 131) + .CECylinderInfo(cylinder, 131)) * .StageInfo(.NORLETEC_CylinderStage(cylinder), 124))
+                        tensionLoss = tensionLoss + ((.HECylinderInfo(cylinder, 132) + .CECylinderInfo(cylinder, 132)) * .StageInfo(.ACI_CylinderStage(cylinder), 125))
+                        compartmentLoss = compartmentLoss + ((.HECylinderInfo(cylinder, 131) + .CECylinderInfo(cylinder, 131)) * .StageInfo(.ACI_CylinderStage(cylinder), 124))
 
                     End If
                 Next
 
                 ' Gas and tension losses are scaled by the frame adjustment, but the compartment
                 ' loss is added unscaled.
-                stageValue = .NORLETEC_FrameHPAdjustment * (gasLoad + tensionLoss) + compartmentLoss
+                stageValue = .ACI_FrameHPAdjustment * (gasLoad + tensionLoss) + compartmentLoss
 
                 ' The scaling happens after stageValue is built, so the ratio below compares
                 ' scaled effective load with stageValue.
-                effectiveLoad = effectiveLoad * .NORLETEC_FrameHPAdjustment
+                effectiveLoad = effectiveLoad * .ACI_FrameHPAdjustment
 
                 totalLoad = totalLoad + effectiveLoad
 
@@ -223,7 +223,7 @@ Partial Public Class MainForm
 
         ' A zero unit BHP gives Infinity or NaN here rather than an exception. Example: 1234.56 /
         ' 1500 * 100 = 82.304, which is stored as 82.3.
-        stageValue = totalLoad / ReportHelpers.Controls(index).NORLETEC_SinglePointUnitBHP * 100
+        stageValue = totalLoad / ReportHelpers.Controls(index).ACI_SinglePointUnitBHP * 100
         results(0) = Int(stageValue * 10 + 0.5) / 10
 
         Return results
@@ -272,7 +272,7 @@ Partial Public Class MainForm
 
         'Declarations
 
-        Dim msgDialog As New NORLETECMsgBox
+        Dim msgDialog As New ACIMsgBox
         Dim menuItem As ToolStripMenuItem
 
         ' The menu item's caption is the full file path.
@@ -282,13 +282,13 @@ Partial Public Class MainForm
 
         If System.IO.File.Exists(menuItem.Text) = False Then
             'File was deleted since it was opened.
-            Dim errorBox As New NORLETECMsgBox
+            Dim errorBox As New ACIMsgBox
             errorBox.Display(ReportHelpers.Resources.GetString("sFileFindError"), 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
 
         If ReportHelpers.IsPrinting = True Then
-            Dim warningBox As New NORLETECMsgBox
+            Dim warningBox As New ACIMsgBox
             ' A return of 7 cancels the open and keeps the current report.
             If warningBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), 4, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo"), "") = 7 Then
                 Exit Sub
@@ -335,7 +335,7 @@ Partial Public Class MainForm
         'Declarations
         Dim i, j As Integer
         Dim text As String
-        Dim messageDialog As New NORLETECMsgBox
+        Dim messageDialog As New ACIMsgBox
 
         ' Stays True for the whole load and is cleared only after a successful load.
         ReportHelpers.IsLoaded = True
@@ -384,27 +384,27 @@ Partial Public Class MainForm
 
                                     'No file found with same name as project or in the .\PR1.5\Project File Names
                                     'directory. Add file with a comment that it cannot be opened and force a save.
-                                    .Labels(i).FileName = ""
+                                    .Labels(i).Key = ""
                                     messageDialog.Display(ReportHelpers.Resources.GetString("sFileFindError") & vbCrLf & vbCrLf & text, 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
 
                                 Else
                                     'Appended the software version, file found and loading.
-                                    .Labels(i).FileName = text
+                                    .Labels(i).Key = text
                                 End If
                             Else
                                 'File found and loading.
-                                .Labels(i).FileName = text
+                                .Labels(i).Key = text
                             End If
                         End If
 
                         'Read the comment.
                         text = reader.ReadLine
-                        .Labels(i).Comment = Trim(text)
+                        .Labels(i).Value = Trim(text)
 
-                        If Trim(.Labels(i).FileName) <> "" Then
+                        If Trim(.Labels(i).Key) <> "" Then
 
                             'Display the cylinder number, comment and file name.
-                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Labels(i).Comment) & " (" & Trim(.Labels(i).FileName) & ")")
+                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Labels(i).Value) & " (" & Trim(.Labels(i).Key) & ")")
                         Else
                             'No file associated with cylinder.
                             ListBox1.Items.Add(Format(i, "00"))
@@ -457,9 +457,9 @@ Partial Public Class MainForm
         UnitConvertLoad.DisplayUnit = "HP"
         UnitConvertTemperature.DisplayUnit = "deg F"
 
-        frmInput.UnitConvertAtmPress.DisplayUnit = "psiA"
-        frmInput.UnitConvertBasePress.DisplayUnit = "psiA"
-        frmInput.UnitConvertBaseTemp.DisplayUnit = "deg F"
+        My.Forms.StationConfigForm.UnitConvertAtmPress.DisplayUnit = "psiA"
+        My.Forms.StationConfigForm.UnitConvertBasePress.DisplayUnit = "psiA"
+        My.Forms.StationConfigForm.UnitConvertBaseTemp.DisplayUnit = "deg F"
 
         'Display the Project information and file names.
         LoadViewerFiles()
@@ -476,7 +476,7 @@ Partial Public Class MainForm
         'Declarations
         Dim i, j As Integer
         Dim text As String
-        Dim messageDialog As New NORLETECMsgBox
+        Dim messageDialog As New ACIMsgBox
         Dim idChars(23) As Char
 
         ReportHelpers.IsLoaded = True
@@ -528,28 +528,28 @@ Partial Public Class MainForm
 
                                     'No file found with same name as project or in the .PR1.5\Project File Names
                                     'directory. Add file with a comment that it cannot be opened and force a save.
-                                    .Labels(i).FileName = ""
+                                    .Labels(i).Key = ""
                                     messageDialog.Display(ReportHelpers.Resources.GetString("sFileFindError") & vbCrLf & vbCrLf & text, 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
                                 Else
                                     'Appended the software version, file found and loading.
-                                    .Labels(i).FileName = text
+                                    .Labels(i).Key = text
                                 End If
                             Else
                                 'File found and loading.
-                                .Labels(i).FileName = text
+                                .Labels(i).Key = text
                             End If
                         End If
 
                         'Read the comment.
 
                         text = reader.ReadString
-                        .Labels(i).Comment = Trim(text)
+                        .Labels(i).Value = Trim(text)
 
 
-                        If Trim(.Labels(i).FileName) <> "" Then
+                        If Trim(.Labels(i).Key) <> "" Then
 
                             'Display the Throw number, comment and file name.
-                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Labels(i).Comment) & " (" & Trim(.Labels(i).FileName) & ")")
+                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Labels(i).Value) & " (" & Trim(.Labels(i).Key) & ")")
                         Else
                             'No file associated with throw
                             ListBox1.Items.Add(Format(i, "00"))
@@ -608,10 +608,10 @@ Partial Public Class MainForm
                     UnitConvertLoad.DisplayUnit = .Prefix
                     UnitConvertTemperature.DisplayUnit = .Header
 
-                    'Populate default unit classes on frmInput.
-                    frmInput.UnitConvertAtmPress.DisplayUnit = .Caption
-                    frmInput.UnitConvertBasePress.DisplayUnit = .Caption
-                    frmInput.UnitConvertBaseTemp.DisplayUnit = .Header
+                    'Populate default unit classes on My.Forms.StationConfigForm.
+                    My.Forms.StationConfigForm.UnitConvertAtmPress.DisplayUnit = .Caption
+                    My.Forms.StationConfigForm.UnitConvertBasePress.DisplayUnit = .Caption
+                    My.Forms.StationConfigForm.UnitConvertBaseTemp.DisplayUnit = .Header
 
                     'set the program options
                     Select Case ReportHelpers.SelectedIndex

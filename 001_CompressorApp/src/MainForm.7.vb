@@ -1,4 +1,4 @@
-Imports NORLETEC_Message_Box
+Imports ACI_Message_Box
 
 Imports System.IO
 Imports Microsoft.Win32
@@ -17,7 +17,7 @@ Partial Public Class MainForm
         Dim placeMenu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         ' Created up front so the legacy re-save prompt below has an instance even when the
         ' unsaved-changes prompt never shows.
-        Dim msgBox As New NORLETECMsgBox
+        Dim msgBox As New ACIMsgBox
 
         OpenFileDialog1.Filter = "ePointsReport Files (*.epf2)|*.epf2|ePointsReport Legacy Files (*.epf)|*.epf"
         OpenFileDialog1.FileName = ""
@@ -30,7 +30,7 @@ Partial Public Class MainForm
                 ' IsPrinting acts as the unsaved-changes flag. Answering No jumps to LEGEND with
                 ' the report untouched.
                 If ReportHelpers.IsPrinting = True Then
-                    msgBox = New NORLETEC_Message_Box.NORLETECMsgBox
+                    msgBox = New ACI_Message_Box.ACIMsgBox
                     If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
                 End If
                 ' Reset comes before OutputDirectory is set and the file loads, so no old report
@@ -52,7 +52,7 @@ Partial Public Class MainForm
             ' loads.
             If Path.GetExtension(OpenFileDialog1.FileName) = ".epf2" Then
                 If ReportHelpers.IsPrinting = True Then
-                    msgBox = New NORLETEC_Message_Box.NORLETECMsgBox
+                    msgBox = New ACI_Message_Box.ACIMsgBox
                     If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
                 End If
                 ResetReport()
@@ -268,9 +268,9 @@ LEGEND:
     Private Sub NewReportMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles _
         mnuNew.Click
 
-        Dim msgBox As New NORLETECMsgBox
+        Dim msgBox As New ACIMsgBox
         If ReportHelpers.IsPrinting = True Then
-            msgBox = New NORLETEC_Message_Box.NORLETECMsgBox
+            msgBox = New ACI_Message_Box.ACIMsgBox
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
         ResetReport()
@@ -285,10 +285,10 @@ LEGEND:
     Private Sub OpenReportMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles _
         mnuOpen.Click
 
-        Dim msgBox As New NORLETEC_Message_Box.NORLETECMsgBox
+        Dim msgBox As New ACI_Message_Box.ACIMsgBox
 
         If ReportHelpers.IsPrinting = True Then
-            msgBox = New NORLETEC_Message_Box.NORLETECMsgBox
+            msgBox = New ACI_Message_Box.ACIMsgBox
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
 
@@ -318,10 +318,10 @@ LEGEND:
     Private Sub OpenLegacyReportMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles _
         mnuOpenLegacy.Click
 
-        Dim msgBox As New NORLETECMsgBox
+        Dim msgBox As New ACIMsgBox
 
         If ReportHelpers.IsPrinting = True Then
-            msgBox = New NORLETEC_Message_Box.NORLETECMsgBox
+            msgBox = New ACI_Message_Box.ACIMsgBox
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
 

@@ -63,7 +63,7 @@ Partial Public Class MainForm
                 System.Diagnostics.Process.Start(fileName)
             Else
                 'File Does not Exists 
-                My.Forms.ConfigureStationForm.ShowDialog(Me)
+                My.Forms.StationConfigForm.ShowDialog(Me)
                 ListBox1.Items.Clear()
                 LoadViewerFiles()
                 Dim index As Integer

@@ -276,11 +276,11 @@ Partial Public Class MainForm
 
     Private Sub SaveDisplayUnits()
         Dim layoutSettings = ReportHelpers.Layout
-        ReportHelpers.Layout.FlowUnit = UnitConvertFlow.DisplayUnit
-        ReportHelpers.Layout.LoadUnit = UnitConvertLoad.DisplayUnit
-        ReportHelpers.Layout.TemperatureUnit = UnitConvertTemperature.DisplayUnit
-        ReportHelpers.Layout.PressureUnit = UnitConvertPressure.DisplayUnit
-        ReportHelpers.Layout.FuelRateUnit = UnitConvertFuelRate.DisplayUnit
+        ReportHelpers.Layout.Footer = UnitConvertFlow.DisplayUnit
+        ReportHelpers.Layout.Prefix = UnitConvertLoad.DisplayUnit
+        ReportHelpers.Layout.Header = UnitConvertTemperature.DisplayUnit
+        ReportHelpers.Layout.Title = UnitConvertPressure.DisplayUnit
+        ReportHelpers.Layout.Suffix = UnitConvertFuelRate.DisplayUnit
     End Sub
 
     'handles the unit changes to the grid
@@ -292,12 +292,12 @@ Partial Public Class MainForm
         ' 2. The header text is rebuilt from the newly saved layout unit.
         If unitKind = 2 Then
             'Temperature
-            Grid1.Columns(3).HeaderText = "Ts1 (" & ReportHelpers.Layout.TemperatureUnit & ")"
-            Grid1.Columns(4).HeaderText = "Ts2 (" & ReportHelpers.Layout.TemperatureUnit & ")"
-            Grid1.Columns(5).HeaderText = "Ts3 (" & ReportHelpers.Layout.TemperatureUnit & ")"
-            Grid1.Columns(6).HeaderText = "Ts4 (" & ReportHelpers.Layout.TemperatureUnit & ")"
-            Grid1.Columns(7).HeaderText = "Ts5 (" & ReportHelpers.Layout.TemperatureUnit & ")"
-            Grid1.Columns(8).HeaderText = "Ts6 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+            Grid1.Columns(3).HeaderText = "Ts1 (" & ReportHelpers.Layout.Header & ")"
+            Grid1.Columns(4).HeaderText = "Ts2 (" & ReportHelpers.Layout.Header & ")"
+            Grid1.Columns(5).HeaderText = "Ts3 (" & ReportHelpers.Layout.Header & ")"
+            Grid1.Columns(6).HeaderText = "Ts4 (" & ReportHelpers.Layout.Header & ")"
+            Grid1.Columns(7).HeaderText = "Ts5 (" & ReportHelpers.Layout.Header & ")"
+            Grid1.Columns(8).HeaderText = "Ts6 (" & ReportHelpers.Layout.Header & ")"
 
             For colIndex = 3 To grid.ColumnCount - 1
                 For rowIndex = 0 To grid.RowCount - 1
@@ -314,8 +314,8 @@ Partial Public Class MainForm
 
         ElseIf unitKind = 1 Then
             'Pressure
-            Grid1.Columns(1).HeaderText = "Ps (" & ReportHelpers.Layout.PressureUnit & ")"
-            Grid1.Columns(2).HeaderText = "Pd (" & ReportHelpers.Layout.PressureUnit & ")"
+            Grid1.Columns(1).HeaderText = "Ps (" & ReportHelpers.Layout.Title & ")"
+            Grid1.Columns(2).HeaderText = "Pd (" & ReportHelpers.Layout.Title & ")"
 
             For colIndex = 1 To 2
                 For rowIndex = 0 To grid.RowCount - 1

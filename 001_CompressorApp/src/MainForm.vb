@@ -74,19 +74,19 @@ Partial Public Class MainForm
     Private Sub ShowPromptDialog(sender As Object, e As EventArgs) Handles mnuLegalInfo.Click
         ' This is the shared default instance, and a modal dialog is hidden rather than disposed
         ' when it closes. These settings therefore stay in place for any later use of
-        ' My.Forms.PromptDialog, which must set its own values.
-        My.Forms.PromptDialog.cmdReject.Visible = False
-        My.Forms.PromptDialog.TextBox1.Visible = False
+        ' My.Forms.LicenseForm, which must set its own values.
+        My.Forms.LicenseForm.cmdReject.Visible = False
+        My.Forms.LicenseForm.TextBox1.Visible = False
         ' The button text comes from the report resources, so it follows the current language
         ' instead of a fixed string.
-        My.Forms.PromptDialog.cmdAccept.Text = ReportHelpers.Resources.GetString("sOk")
+        My.Forms.LicenseForm.cmdAccept.Text = ReportHelpers.Resources.GetString("sOk")
         ' Passing Me as owner keeps the dialog modal over the main form and above it in the window
         ' order.
-        My.Forms.PromptDialog.ShowDialog(Me)
+        My.Forms.LicenseForm.ShowDialog(Me)
     End Sub
 
     Private Sub ShowAboutDialog(sender As Object, e As EventArgs) Handles mnuAbout.Click
-        My.Forms.AboutDialog.ShowDialog(Me)
+        My.Forms.AboutForm.ShowDialog(Me)
     End Sub
 
     Private Sub OnWebsiteClick(sender As Object, e As EventArgs) Handles PictureBox1.Click
