@@ -499,7 +499,7 @@ Partial Public Class MainForm
                     ' The read only fills 24 characters, one char after the skipped leading char.
                     ' On a mismatch the load stops here: the Using block still closes the file,
                     ' but LoadViewerFiles and the flag resets below are skipped.
-                    If Not (String.Equals(text, "NORLETEC's eRCM Points Report")) Then
+                    If Not (String.Equals(text, "ACI's eRCM Points Report")) Then
                         messageDialog.Display(ReportHelpers.Resources.GetString("sFileFindError"), 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
                         Exit Sub
                     End If

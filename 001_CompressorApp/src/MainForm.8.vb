@@ -317,7 +317,7 @@ Partial Public Class MainForm
 
                             ' The common base conditions are applied only after the comparisons
                             ' above, so the warnings report the file's own values.
-                            ReportHelpers.Controls(modelIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.Padding, ReportHelpers.Layout.Spacing)
+                            ReportHelpers.Controls(modelIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.Padding, ReportHelpers.Layout.Spacing + 459.67)
                             'set unit convert Base Conditions from first model set first model
                             If modelIndex = 1 Then
                                 UnitConvertFlow.BasePressurePSIA = ReportHelpers.Controls(1).ACI_FrameBasePressAbsForFlow
