@@ -182,12 +182,12 @@ Partial Public Class MainForm
 
                         gasLoad = gasLoad + cylinderLoad
 
-                        ' Efficiencies always come from Controls(1), whatever index is. A cylinder
-                        ' value of exactly 1 means the frame efficiency is used instead.
-                        If ReportHelpers.Controls(1).ACI_CylinderMechEffCyl(cylinder) = 1 Then
-                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(1).ACI_FrameMechEff
+                        ' Efficiencies come from this unit's kernel. A cylinder value of exactly 1
+                        ' means the frame efficiency is used instead.
+                        If ReportHelpers.Controls(index).ACI_CylinderMechEffCyl(cylinder) = 1 Then
+                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(index).ACI_FrameMechEff
                         Else
-                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(1).ACI_CylinderMechEffCyl(cylinder)
+                            effectiveLoad = effectiveLoad + (cylinderLoad) * ReportHelpers.Controls(index).ACI_CylinderMechEffCyl(cylinder)
                         End If
 
                         tensionLoss = tensionLoss + ((.HECylinderInfo(cylinder, 132) + .CECylinderInfo(cylinder, 132)) * .StageInfo(.ACI_CylinderStage(cylinder), 125))

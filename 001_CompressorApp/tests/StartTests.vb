@@ -8,17 +8,36 @@ Public Class StartTests
 
     Private Const KeyName As String = "Software\NORLETEC's eRCM Points Report\"
 
+    ''' <summary>The texts of the dialogs AnswerDialogs answered, and the report grids it closed.</summary>
+    Friend Shared Answered As New List(Of String)
+    Friend Shared Reports As New List(Of String(,))
+
     ''' <summary>
     ''' Answers the dialogs the program shows (each runs its own message loop): the licence with
-    ''' Accept, a message box with its default button. Dispose the timer to stop.
+    ''' Accept, the station with Continue, a report is read and closed, a message box gets its
+    ''' default button. Dispose the timer to stop.
     ''' </summary>
     Friend Shared Function AnswerDialogs() As Timer
+        Answered.Clear()
+        Reports.Clear()
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each shown As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal).ToList()
-                                       Dim license = TryCast(shown, LicenseForm)
-                                       If license IsNot Nothing Then
-                                           license.cmdAccept.PerformClick()
+                                       Answered.Add(String.Join(" ", shown.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
+                                       If TypeOf shown Is LicenseForm Then
+                                           DirectCast(shown, LicenseForm).cmdAccept.PerformClick()
+                                       ElseIf TypeOf shown Is StationConfigForm Then
+                                           DirectCast(shown, StationConfigForm).cmdContinue.PerformClick()
+                                       ElseIf TypeOf shown Is PointReportForm Then
+                                           Dim grid As DataGridView = DirectCast(shown, PointReportForm).Grid1
+                                           Dim cells(grid.RowCount - 1, grid.ColumnCount - 1) As String
+                                           For r = 0 To grid.RowCount - 1
+                                               For c = 0 To grid.ColumnCount - 1
+                                                   cells(r, c) = CStr(grid(c, r).Value)
+                                               Next
+                                           Next
+                                           Reports.Add(cells)
+                                           shown.Close()
                                        ElseIf shown.AcceptButton IsNot Nothing Then
                                            shown.AcceptButton.PerformClick()
                                        End If
@@ -26,6 +45,15 @@ Public Class StartTests
                                End Sub
         timer.Start()
         Return timer
+    End Function
+
+    ''' <summary>A main window after the licence was accepted, as the program starts it.</summary>
+    Friend Shared Function StartMainWindow() As MainForm
+        Registry.CurrentUser.CreateSubKey(KeyName).SetValue("LicenseAccept", "1")
+        Dim main As New MainForm
+        main.Show()
+        Application.DoEvents()
+        Return main
     End Function
 
     ' Job 1: the first start shows the licence agreement; Accept stores LicenseAccept and the main

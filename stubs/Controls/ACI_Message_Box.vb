@@ -25,8 +25,12 @@ Namespace ACI_Message_Box
                 panel.FlowDirection = FlowDirection.RightToLeft
                 panel.Height = 40
                 If (buttons And MsgBoxStyle.YesNo) = MsgBoxStyle.YesNo Then
-                    panel.Controls.Add(NewButton(If(caption2 <> "", caption2, "No"), DialogResult.No))
-                    panel.Controls.Add(NewButton(If(caption1 <> "", caption1, "Yes"), DialogResult.Yes))
+                    Dim no As Button = NewButton(If(caption2 <> "", caption2, "No"), DialogResult.No)
+                    Dim yes As Button = NewButton(If(caption1 <> "", caption1, "Yes"), DialogResult.Yes)
+                    panel.Controls.Add(no)
+                    panel.Controls.Add(yes)
+                    dialog.AcceptButton = yes
+                    dialog.CancelButton = no
                 Else
                     Dim ok As Button = NewButton(If(caption2 <> "", caption2, If(caption1 <> "", caption1, "OK")), DialogResult.OK)
                     panel.Controls.Add(ok)

@@ -1,0 +1,139 @@
+Imports System.IO
+Imports CompressorApp
+
+' The points report end to end, and the project files, through the main window as a user drives it.
+Public Class ReportTests
+    Implements IDisposable
+
+    Private ReadOnly _answers As Timer = StartTests.AnswerDialogs()
+    Private ReadOnly _main As MainForm = StartTests.StartMainWindow()
+
+    Private Shared Function Sample(ByVal name As String) As String
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+    End Function
+
+    Private Sub ConfigureStation(ParamArray ByVal unitFiles As String())
+        For i = 0 To unitFiles.Length - 1
+            ReportHelpers.Layout.Labels(i + 1).Key = unitFiles(i)
+        Next
+        _main.mnuConfigStation.PerformClick()
+    End Sub
+
+    Private Sub EnterPoint(ByVal row As Integer, ParamArray ByVal values As String())
+        For c = 0 To values.Length - 1
+            _main.Grid1(c + 1, row).Value = values(c)
+        Next
+    End Sub
+
+    Private Shared Function Said(ByVal key As String) As Boolean
+        Return StartTests.Answered.Any(Function(t) t.Contains(ReportHelpers.Resources.GetString(key)))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ReportHelpers.IsPrinting = False
+        _main.Close()
+        _answers.Dispose()
+    End Sub
+
+    ' Job 5: every point against every unit through the kernels, shown by the report window.
+    <Fact>
+    Public Sub ReportOnTwoUnitsAndThreePointsComesFromTheKernels()
+        ConfigureStation(Sample("Unit #1.rvf"), Sample("Unit #2.rvf"))
+        Assert.StartsWith("01: Model #1 (", CStr(_main.ListBox1.Items(0)))
+        EnterPoint(0, "60", "450", "80", "110")
+        EnterPoint(1, "70", "500", "80", "110")
+        EnterPoint(2, "65", "400", "80", "110")
+        _main.cmdMakeReports.PerformClick()
+
+        Assert.Equal(3, ReportHelpers.CurrentPage)
+        For p = 1 To 3
+            For u = 1 To 2
+                Assert.True(CSng(ReportHelpers.Points(p).Cells(1, u)) > 0)
+                Assert.True(CSng(ReportHelpers.Points(p).Cells(2, u)) > 0)
+            Next
+        Next
+        Assert.NotEqual(ReportHelpers.Points(1).Cells(1, 2), ReportHelpers.Points(3).Cells(1, 2))
+        Dim shown = Assert.Single(StartTests.Reports)
+        Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 1), "#####0.000"), shown(1, 2))
+        Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 2), "#####0.000"), shown(1, 3))
+    End Sub
+
+    ' Job 7: a saved project opens again with the same grid, units, unit files and method.
+    <Fact>
+    Public Sub SaveThenOpenGivesTheSameProject()
+        ConfigureStation(Sample("Unit #2.rvf"))
+        EnterPoint(0, "60", "450", "80", "110")
+        _main.mnuMaxAllowedLoad.PerformClick()
+        _main.UnitConvertTemperature.DisplayUnit = "deg C"
+        Dim file As String = Path.Combine(Path.GetTempPath(), "saved project.epf2")
+        ReportHelpers.OutputDirectory = file
+        _main.mnuSave.PerformClick()
+
+        _main.mnuNew.PerformClick()
+        Assert.Equal("", CStr(_main.Grid1(1, 0).Value))
+        _main.mnuRecentFile1.Text = file
+        _main.mnuRecentFile1.PerformClick()
+
+        Assert.Equal("60", CStr(_main.Grid1(1, 0).Value))
+        Assert.Equal("26.67", CStr(_main.Grid1(3, 0).Value))
+        Assert.Equal("deg C", _main.UnitConvertTemperature.DisplayUnit)
+        Assert.Equal(Sample("Unit #2.rvf"), ReportHelpers.Layout.Labels(1).Key)
+        Assert.Equal(1, ReportHelpers.SelectedIndex)
+        Assert.True(_main.mnuMaxAllowedLoad.Checked)
+    End Sub
+
+    ' The sample project finds its unit files beside it, and a file of another kind is refused.
+    <Fact>
+    Public Sub SampleProjectOpensAndOtherFilesAreRefused()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "sample project")
+        Directory.CreateDirectory(folder)
+        For Each name In {"TestFile.epf2", "Unit #1.rvf", "Unit #2.rvf", "Unit #3.rvf", "Unit #4.rvf"}
+            File.Copy(Sample(name), Path.Combine(folder, name), True)
+        Next
+        _main.mnuRecentFile1.Text = Path.Combine(folder, "TestFile.epf2")
+        _main.mnuRecentFile1.PerformClick()
+        Assert.Equal(4, _main.ListBox1.Items.Cast(Of String)().Count(Function(t) t.Contains(".rvf")))
+        Assert.Equal("110", CStr(_main.Grid1(1, 2).Value))
+
+        Dim other As String = Path.Combine(folder, "other.epf2")
+        File.WriteAllText(other, "Something else entirely, not a points report.")
+        _main.mnuRecentFile1.Text = other
+        _main.mnuRecentFile1.PerformClick()
+        Assert.True(Said("sFileFindError"))
+    End Sub
+
+    ' Job 6: a new pressure unit converts the grid's pressure columns and their headers.
+    <Fact>
+    Public Sub UnitChangeConvertsTheGrid()
+        EnterPoint(0, "60", "450", "80")
+        _main.UnitConvertPressure.DisplayUnit = "kPa"
+        Assert.Equal("Ps (kPa)", _main.Grid1.Columns(1).HeaderText)
+        Assert.Equal(Format((60 + 14.696) * 6.894757, "#####0.00"), CStr(_main.Grid1(1, 0).Value))
+        Assert.Equal("80", CStr(_main.Grid1(3, 0).Value))
+    End Sub
+
+    ' The refusals the program makes: no points, a specified flow of zero, a file that is no unit
+    ' file; and the warning where a unit file's base conditions differ from the station's.
+    <Fact>
+    Public Sub RefusalsAndBaseConditionWarning()
+        _main.cmdMakeReports.PerformClick()
+        Assert.True(Said("sNoUnits") OrElse Said("sNoOpPoints"))
+
+        ConfigureStation(Sample("Unit #1.rvf"))
+        _main.cmdMakeReports.PerformClick()
+        Assert.True(Said("sNoOpPoints"))
+
+        _main.mnuSpecFlow.PerformClick()
+        Assert.True(Said("sBadFlow"))
+        Assert.Equal(2, ReportHelpers.SelectedIndex)
+
+        Dim notUnit As String = Path.Combine(Path.GetTempPath(), "not a unit.rvf")
+        File.WriteAllText(notUnit, "nothing = here")
+        ReportHelpers.Layout.Spacing = 70
+        ConfigureStation(notUnit, Sample("Unit #2.rvf"))
+        Assert.True(Said("sInvalidViewerFile"))
+        Assert.Contains(StartTests.Answered, Function(t) t.Contains("Temperature base condition does NOT match"))
+        Assert.True(_main.lblBaseConditions.Visible)
+    End Sub
+
+End Class
