@@ -11,6 +11,8 @@ Public Class StartTests
     ''' <summary>The texts of the dialogs AnswerDialogs answered, and the report grids it closed.</summary>
     Friend Shared Answered As New List(Of String)
     Friend Shared Reports As New List(Of String(,))
+    ''' <summary>When set, a Yes/No question is answered No.</summary>
+    Friend Shared AnswerNo As Boolean
 
     ''' <summary>
     ''' Answers the dialogs the program shows (each runs its own message loop): the licence with
@@ -20,10 +22,11 @@ Public Class StartTests
     Friend Shared Function AnswerDialogs() As Timer
         Answered.Clear()
         Reports.Clear()
+        AnswerNo = False
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each shown As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal).ToList()
-                                       Answered.Add(String.Join(" ", shown.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
+                                       Answered.Add(shown.GetType().Name & ": " & String.Join(" ", shown.Controls.OfType(Of Label)().Select(Function(l) l.Text)))
                                        If TypeOf shown Is LicenseForm Then
                                            DirectCast(shown, LicenseForm).cmdAccept.PerformClick()
                                        ElseIf TypeOf shown Is StationConfigForm Then
@@ -38,8 +41,12 @@ Public Class StartTests
                                            Next
                                            Reports.Add(cells)
                                            shown.Close()
+                                       ElseIf AnswerNo AndAlso shown.CancelButton IsNot Nothing Then
+                                           CType(shown.CancelButton, Button).PerformClick()
                                        ElseIf shown.AcceptButton IsNot Nothing Then
                                            shown.AcceptButton.PerformClick()
+                                       Else
+                                           shown.Close()
                                        End If
                                    Next
                                End Sub
