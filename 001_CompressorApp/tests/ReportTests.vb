@@ -58,6 +58,41 @@ Public Class ReportTests
         Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 2), "#####0.000"), shown(1, 3))
     End Sub
 
+    ' Job 4: a specified flow finds the speed at which the unit gives it.
+    <Fact>
+    Public Sub SpecifiedFlowReportMeetsTheFlow()
+        ConfigureStation(Sample("Unit #2.rvf"))
+        EnterPoint(0, "60", "450", "80", "110")
+        _main.cmdMakeReports.PerformClick()
+        Dim maxFlow As Single = CSng(ReportHelpers.Points(1).Cells(2, 1))
+        ReportHelpers.Scale = CSng(Math.Round(maxFlow * 0.9, 2))
+        _main.mnuSpecFlow.PerformClick()
+        Assert.Equal(10, ReportHelpers.SelectedIndex)
+        _main.cmdMakeReports.PerformClick()
+        Assert.Equal(ReportHelpers.Scale, CSng(ReportHelpers.Points(1).Cells(2, 1)), 1)
+        Assert.True(CSng(ReportHelpers.Points(1).Cells(6, 1)) < CSng(ReportHelpers.Points(1).Cells(20, 1)))
+    End Sub
+
+    ' Job 7: a legacy .epf project loads its base conditions, unit files and points.
+    <Fact>
+    Public Sub LegacyProjectLoads()
+        Dim lines As New List(Of String) From {"14.7", "14.65", "60"}
+        lines.AddRange({Sample("Unit #1.rvf"), "Legacy unit"})
+        For i = 2 To 10
+            lines.AddRange({"", ""})
+        Next
+        lines.Add("0")
+        lines.AddRange({"60", "450", "80", "", ""})
+        Dim legacy As String = Path.Combine(Path.GetTempPath(), "legacy project.epf")
+        File.WriteAllLines(legacy, lines)
+        _main.mnuRecentFile1.Text = legacy
+        _main.mnuRecentFile1.PerformClick()
+        Assert.Equal(14.65!, ReportHelpers.Layout.Padding)
+        Assert.Equal("01: Legacy unit (" & Sample("Unit #1.rvf") & ")", CStr(_main.ListBox1.Items(0)))
+        Assert.Equal("450", CStr(_main.Grid1(2, 0).Value))
+        Assert.True(ReportHelpers.Controls(1).SuccessfulFileLoad)
+    End Sub
+
     ' Job 7: a saved project opens again with the same grid, units, unit files and method.
     <Fact>
     Public Sub SaveThenOpenGivesTheSameProject()
