@@ -84,22 +84,24 @@ namespace eRCM_Kernel
             }
             classMain main = this.classMainObj;
             main.Speed = this.CurrRPM;
+            Action<double> setSuction = p => Module1.bne(this.classKernelObj, p, 1, true);
+            Action<double> setDischarge = p => Module1.bnb(this.classKernelObj, p, main.lNcylinder, true);
             if (this.CalcOfflineSafetyMap)
             {
-                this.Offline_MinSafePs1 = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, p => Module1.bne(this.classKernelObj, p, 1, true), false);
-                this.Offline_MaxSafePs1 = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, p => Module1.bne(this.classKernelObj, p, 1, true), true);
-                this.Offline_MinSafePd1 = this.SafeLimit(this.CurrLoadStep, main.PdRangeMin, main.PdRangeMax, p => Module1.bnb(this.classKernelObj, p, main.lNcylinder, true), false);
-                this.Offline_MaxSafePd1 = this.SafeLimit(this.CurrLoadStep, main.PdRangeMin, main.PdRangeMax, p => Module1.bnb(this.classKernelObj, p, main.lNcylinder, true), true);
+                this.Offline_MinSafePs1 = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, setSuction, false);
+                this.Offline_MaxSafePs1 = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, setSuction, true);
+                this.Offline_MinSafePd1 = this.SafeLimit(this.CurrLoadStep, main.PdRangeMin, main.PdRangeMax, setDischarge, false);
+                this.Offline_MaxSafePd1 = this.SafeLimit(this.CurrLoadStep, main.PdRangeMin, main.PdRangeMax, setDischarge, true);
                 int start = Math.Max(1, this.FindStartUpLoadStep(this.CurrPs, this.CurrPd, this.CurrRPM));
-                this.Offline_MinSafePs2 = this.SafeLimit(start, main.PsRangeMin, main.PsRangeMax, p => Module1.bne(this.classKernelObj, p, 1, true), false);
-                this.Offline_MaxSafePs2 = this.SafeLimit(start, main.PsRangeMin, main.PsRangeMax, p => Module1.bne(this.classKernelObj, p, 1, true), true);
-                this.Offline_MinSafePd2 = this.SafeLimit(start, main.PdRangeMin, main.PdRangeMax, p => Module1.bnb(this.classKernelObj, p, main.lNcylinder, true), false);
-                this.Offline_MaxSafePd2 = this.SafeLimit(start, main.PdRangeMin, main.PdRangeMax, p => Module1.bnb(this.classKernelObj, p, main.lNcylinder, true), true);
+                this.Offline_MinSafePs2 = this.SafeLimit(start, main.PsRangeMin, main.PsRangeMax, setSuction, false);
+                this.Offline_MaxSafePs2 = this.SafeLimit(start, main.PsRangeMin, main.PsRangeMax, setSuction, true);
+                this.Offline_MinSafePd2 = this.SafeLimit(start, main.PdRangeMin, main.PdRangeMax, setDischarge, false);
+                this.Offline_MaxSafePd2 = this.SafeLimit(start, main.PdRangeMin, main.PdRangeMax, setDischarge, true);
             }
             this.SpeedMin_CurrLS = this.SafeLimit(this.CurrLoadStep, main.SpeedRangeMin, main.SpeedRangeMax, s => main.Speed = s, false);
             this.SpeedMax_CurrLS = this.SafeLimit(this.CurrLoadStep, main.SpeedRangeMin, main.SpeedRangeMax, s => main.Speed = s, true);
-            this.PsMin_CurrLS = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, p => Module1.bne(this.classKernelObj, p, 1, true), false);
-            this.PsMax_CurrLS = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, p => Module1.bne(this.classKernelObj, p, 1, true), true);
+            this.PsMin_CurrLS = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, setSuction, false);
+            this.PsMax_CurrLS = this.SafeLimit(this.CurrLoadStep, main.PsRangeMin, main.PsRangeMax, setSuction, true);
             this.NextLSUp = -1;
             this.NextLSDown = -1;
             switch (main.NextLSmode)
