@@ -159,9 +159,9 @@ Partial Public Class MainForm
                         ReportHelpers.OutputDirectory = commandText
                         LoadBinaryFile(commandText)
 
-                        ' This keeps the text before the last backslash, e.g. "C:\Data\a.epf2"
+                        ' This keeps the text before the last path separator, e.g. "C:\Data\a.epf2"
                         ' gives "C:\Data".
-                        AddRecentPlace(Strings.Left(ReportHelpers.OutputDirectory, ReportHelpers.OutputDirectory.LastIndexOf("\")))
+                        AddRecentPlace(Strings.Left(ReportHelpers.OutputDirectory, ReportHelpers.OutputDirectory.LastIndexOf(Path.DirectorySeparatorChar)))
 
                         AddRecentFile(ReportHelpers.OutputDirectory)
                         Me.Text = _baseTitle & " File: " & ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)

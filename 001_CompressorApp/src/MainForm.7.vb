@@ -87,7 +87,7 @@ LEGEND:
 
             ' Relies on DropDownItems 0-8 being mnuPlaces1-9 in order. Blank slots are hidden.
             For i As Integer = 0 To 8
-                If mnuRecentPlaces.DropDownItems(i).Text.Length >= 1 Then
+                If Len(mnuRecentPlaces.DropDownItems(i).Text) >= 1 Then
                     mnuRecentPlaces.DropDownItems(i).Visible = True
                 Else
                     mnuRecentPlaces.DropDownItems(i).Visible = False
@@ -251,7 +251,7 @@ LEGEND:
             mnuRecentFile1.Text = fileName
 
             For i As Integer = 0 To 8
-                If mnuRecentFiles.DropDownItems(i).Text.Length >= 1 Then
+                If Len(mnuRecentFiles.DropDownItems(i).Text) >= 1 Then
                     mnuRecentFiles.DropDownItems(i).Visible = True
                 Else
                     mnuRecentFiles.DropDownItems(i).Visible = False
@@ -302,9 +302,9 @@ LEGEND:
         If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
             ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
             LoadBinaryFile(ReportHelpers.OutputDirectory)
-            ' Keeps the path up to the last backslash, without that backslash. For example,
+            ' Keeps the path up to the last path separator, without that separator. For example,
             ' "C:\Reports\May.epf2" gives "C:\Reports".
-            AddRecentPlace(Strings.Left(OpenFileDialog1.FileName, OpenFileDialog1.FileName.LastIndexOf("\"c)))
+            AddRecentPlace(Strings.Left(OpenFileDialog1.FileName, OpenFileDialog1.FileName.LastIndexOf(Path.DirectorySeparatorChar)))
             AddRecentFile(ReportHelpers.OutputDirectory)
             Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)
         End If
@@ -336,7 +336,7 @@ LEGEND:
             ' Set only on legacy loads, and before LoadTextFile, which takes no path.
             _currentFileName = Path.GetFileNameWithoutExtension(ReportHelpers.OutputDirectory)
             LoadTextFile()
-            AddRecentPlace(Strings.Left(OpenFileDialog1.FileName, OpenFileDialog1.FileName.LastIndexOf("\"c)))
+            AddRecentPlace(Strings.Left(OpenFileDialog1.FileName, OpenFileDialog1.FileName.LastIndexOf(Path.DirectorySeparatorChar)))
             AddRecentFile(ReportHelpers.OutputDirectory)
 
             Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)

@@ -180,7 +180,7 @@ Partial Public Class MainForm
 
                 Call AddRecentFile(SaveFileDialog1.FileName)
 
-                Dim folder As String = Strings.Left(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf("\"))
+                Dim folder As String = Strings.Left(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
                 Call AddRecentPlace(folder)
             End If
         Else
@@ -207,7 +207,7 @@ Partial Public Class MainForm
 
             Call AddRecentFile(SaveFileDialog1.FileName)
 
-            Dim folder As String = Strings.Left(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf("\"))
+            Dim folder As String = Strings.Left(SaveFileDialog1.FileName, SaveFileDialog1.FileName.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
             Call AddRecentPlace(folder)
         End If
     End Sub
