@@ -159,9 +159,9 @@ Partial Public Class MainForm
         Dim gasLoad As Single
         Dim cylinderLoad As Single
 
-        ' Seven slots. Index 0 is the total percent, index 2*stage-1 is the stage load, and index
-        ' 2*stage is that stage's ratio percent, so only stages 1 to 3 fit.
-        Dim results(6) As Single
+        ' Thirteen slots. Index 0 is the total percent, index 2*stage-1 is the stage load, and index
+        ' 2*stage is that stage's ratio percent, so stages 1 to 6 fit.
+        Dim results(12) As Single
 
         totalLoad = 0
 
