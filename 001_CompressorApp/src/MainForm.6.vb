@@ -456,6 +456,7 @@ Partial Public Class MainForm
         UnitConvertFuelRate.DisplayUnit = "Mscf/hr"
         UnitConvertLoad.DisplayUnit = "HP"
         UnitConvertTemperature.DisplayUnit = "deg F"
+        SaveDisplayUnits()
 
         My.Forms.StationConfigForm.UnitConvertAtmPress.DisplayUnit = "psiA"
         My.Forms.StationConfigForm.UnitConvertBasePress.DisplayUnit = "psiA"

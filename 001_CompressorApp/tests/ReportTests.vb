@@ -25,6 +25,11 @@ Public Class ReportTests
         Next
     End Sub
 
+    ''' <summary>Picks a unit in a unit control's list, as the user does.</summary>
+    Private Shared Sub PickUnit(ByVal picker As UnitConversion.UnitConvert, ByVal unit As String)
+        picker.Controls.OfType(Of ComboBox)().Single().SelectedItem = unit
+    End Sub
+
     Private Shared Function Said(ByVal key As String) As Boolean
         Return StartTests.Answered.Any(Function(t) t.Contains(ReportHelpers.Resources.GetString(key)))
     End Function
@@ -35,14 +40,17 @@ Public Class ReportTests
         _answers.Dispose()
     End Sub
 
-    ' Job 5: every point against every unit through the kernels, shown by the report window.
+    ' Job 5: every point against every unit through the kernels, shown by the report window; a
+    ' unit of four stages gets its fourth stage's results.
     <Fact>
-    Public Sub ReportOnTwoUnitsAndThreePointsComesFromTheKernels()
-        ConfigureStation(Sample("Unit #1.rvf"), Sample("Unit #2.rvf"))
+    Public Sub ReportOnThreeUnitsAndThreePointsComesFromTheKernels()
+        Dim fourStages As String = Path.Combine(Path.GetTempPath(), "four stage unit.rvf")
+        File.WriteAllText(fourStages, File.ReadAllText(Sample("Unit #3.rvf")).Replace("stages = 3", "stages = 4").Replace("cylinders = 4", "cylinders = 5" & vbLf & "cylinder5 = 4, 5.0, 5.5, 2.5, 14, 18").Replace("pd_min = 600", "pd_min = 300").Replace("90, 90", "90, 90, 90").Replace("130, 130", "130, 130, 130"))
+        ConfigureStation(Sample("Unit #1.rvf"), Sample("Unit #2.rvf"), fourStages)
         Assert.StartsWith("01: Model #1 (", CStr(_main.ListBox1.Items(0)))
-        EnterPoint(0, "60", "450", "80", "110")
-        EnterPoint(1, "70", "500", "80", "110")
-        EnterPoint(2, "65", "400", "80", "110")
+        EnterPoint(0, "60", "450", "80", "110", "110", "110")
+        EnterPoint(1, "70", "500", "80", "110", "110", "110")
+        EnterPoint(2, "65", "400", "80", "110", "110", "110")
         _main.cmdMakeReports.PerformClick()
 
         Assert.Equal(3, ReportHelpers.CurrentPage)
@@ -53,6 +61,7 @@ Public Class ReportTests
             Next
         Next
         Assert.NotEqual(ReportHelpers.Points(1).Cells(1, 2), ReportHelpers.Points(3).Cells(1, 2))
+        Assert.True(CSng(ReportHelpers.Points(1).Cells(34, 3)) > 0)
         Dim shown = Assert.Single(StartTests.Reports)
         Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 1), "#####0.000"), shown(1, 2))
         Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 2), "#####0.000"), shown(1, 3))
@@ -73,7 +82,8 @@ Public Class ReportTests
         Assert.True(CSng(ReportHelpers.Points(1).Cells(6, 1)) < CSng(ReportHelpers.Points(1).Cells(20, 1)))
     End Sub
 
-    ' Job 7: a legacy .epf project loads its base conditions, unit files and points.
+    ' Job 7: a legacy .epf project loads its base conditions, unit files and points, in the default
+    ' display units.
     <Fact>
     Public Sub LegacyProjectLoads()
         Dim lines As New List(Of String) From {"14.7", "14.65", "60"}
@@ -85,36 +95,47 @@ Public Class ReportTests
         lines.AddRange({"60", "450", "80", "", ""})
         Dim legacy As String = Path.Combine(Path.GetTempPath(), "legacy project.epf")
         File.WriteAllLines(legacy, lines)
+        PickUnit(_main.UnitConvertPressure, "bar")
         _main.mnuRecentFile1.Text = legacy
         _main.mnuRecentFile1.PerformClick()
         Assert.Equal(14.65!, ReportHelpers.Layout.Padding)
+        Assert.Equal("psiG", ReportHelpers.Layout.Title)
         Assert.Equal("01: Legacy unit (" & Sample("Unit #1.rvf") & ")", CStr(_main.ListBox1.Items(0)))
         Assert.Equal("450", CStr(_main.Grid1(2, 0).Value))
         Assert.True(ReportHelpers.Controls(1).SuccessfulFileLoad)
     End Sub
 
-    ' Job 7: a saved project opens again with the same grid, units, unit files and method.
+    ' Job 7: a project saved through Save As, to a path as this machine gives it, opens again in a
+    ' new main window from the recent list with the same grid, display units, unit files and method.
     <Fact>
     Public Sub SaveThenOpenGivesTheSameProject()
         ConfigureStation(Sample("Unit #2.rvf"))
-        EnterPoint(0, "60", "450", "80", "110")
+        Dim units As New Dictionary(Of UnitConversion.UnitConvert, String) From {{_main.UnitConvertPressure, "bar"}, {_main.UnitConvertTemperature, "deg C"}, {_main.UnitConvertLoad, "kW"}, {_main.UnitConvertFlow, "E3m3/d"}, {_main.UnitConvertFuelRate, "m3/hr"}}
+        For Each pick In units
+            PickUnit(pick.Key, pick.Value)
+        Next
+        EnterPoint(0, "5", "31", "27", "43")
         _main.mnuMaxAllowedLoad.PerformClick()
-        _main.UnitConvertTemperature.DisplayUnit = "deg C"
         Dim file As String = Path.Combine(Path.GetTempPath(), "saved project.epf2")
-        ReportHelpers.OutputDirectory = file
-        _main.mnuSave.PerformClick()
+        IO.File.Delete(file)
+        StartTests.FileToChoose = file
+        _main.mnuSaveAs.PerformClick()
+        Assert.Equal(file, _main.mnuRecentFile1.Text)
 
-        _main.mnuNew.PerformClick()
-        Assert.Equal("", CStr(_main.Grid1(1, 0).Value))
-        _main.mnuRecentFile1.Text = file
-        _main.mnuRecentFile1.PerformClick()
-
-        Assert.Equal("60", CStr(_main.Grid1(1, 0).Value))
-        Assert.Equal("26.67", CStr(_main.Grid1(3, 0).Value))
-        Assert.Equal("deg C", _main.UnitConvertTemperature.DisplayUnit)
-        Assert.Equal(Sample("Unit #2.rvf"), ReportHelpers.Layout.Labels(1).Key)
-        Assert.Equal(1, ReportHelpers.SelectedIndex)
-        Assert.True(_main.mnuMaxAllowedLoad.Checked)
+        Dim reopened As MainForm = StartTests.StartMainWindow()
+        Try
+            reopened.mnuRecentFile1.PerformClick()
+            Assert.Equal("5", CStr(reopened.Grid1(1, 0).Value))
+            Assert.Equal("27", CStr(reopened.Grid1(3, 0).Value))
+            Assert.Equal("Ts1 (deg C)", reopened.Grid1.Columns(3).HeaderText)
+            For Each pick In units
+                Assert.Equal(pick.Value, CType(reopened.Controls.Find(pick.Key.Name, True).Single(), UnitConversion.UnitConvert).DisplayUnit)
+            Next
+            Assert.Equal(Sample("Unit #2.rvf"), ReportHelpers.Layout.Labels(1).Key)
+            Assert.True(reopened.mnuMaxAllowedLoad.Checked)
+        Finally
+            reopened.Close()
+        End Try
     End Sub
 
     ' The sample project finds its unit files beside it, and a file of another kind is refused.
@@ -141,7 +162,7 @@ Public Class ReportTests
     <Fact>
     Public Sub UnitChangeConvertsTheGrid()
         EnterPoint(0, "60", "450", "80")
-        _main.UnitConvertPressure.DisplayUnit = "kPa"
+        PickUnit(_main.UnitConvertPressure, "kPa")
         Assert.Equal("Ps (kPa)", _main.Grid1.Columns(1).HeaderText)
         Assert.Equal(Format((60 + 14.696) * 6.894757, "#####0.00"), CStr(_main.Grid1(1, 0).Value))
         Assert.Equal("80", CStr(_main.Grid1(3, 0).Value))

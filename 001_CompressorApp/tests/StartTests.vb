@@ -13,6 +13,8 @@ Public Class StartTests
     Friend Shared Reports As New List(Of String(,))
     ''' <summary>When set, a Yes/No question is answered No.</summary>
     Friend Shared AnswerNo As Boolean
+    ''' <summary>The path typed into the next file dialog.</summary>
+    Friend Shared FileToChoose As String
 
     ''' <summary>
     ''' Answers the dialogs the program shows (each runs its own message loop): the licence with
@@ -41,6 +43,10 @@ Public Class StartTests
                                            Next
                                            Reports.Add(cells)
                                            shown.Close()
+                                       ElseIf FileToChoose IsNot Nothing AndAlso shown.GetType().DeclaringType Is GetType(CommonDialog) Then
+                                           shown.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = FileToChoose
+                                           FileToChoose = Nothing
+                                           shown.AcceptButton.PerformClick()
                                        ElseIf AnswerNo AndAlso shown.CancelButton IsNot Nothing Then
                                            CType(shown.CancelButton, Button).PerformClick()
                                        ElseIf shown.AcceptButton IsNot Nothing Then

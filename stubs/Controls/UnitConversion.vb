@@ -85,11 +85,17 @@ Namespace UnitConversion
                 Return _displayUnit
             End Get
             Set(ByVal value As String)
-                Dim index As Integer = _units.FindStringExact(value)
-                If index >= 0 AndAlso index <> _units.SelectedIndex Then
-                    _units.SelectedIndex = index
-                Else
+                ' A set in code converts the shown value but raises no UnitsChanged; only the
+                ' user's pick in the list does. Names match as Convert compares them.
+                Dim index As Integer = -1
+                For i As Integer = 0 To _units.Items.Count - 1
+                    If Normalize(CStr(_units.Items(i))) = Normalize(value) Then index = i
+                Next
+                If index < 0 Then
                     _displayUnit = value
+                Else
+                    ChangeUnit(CStr(_units.Items(index)))
+                    _units.SelectedIndex = index
                 End If
             End Set
         End Property
@@ -155,11 +161,16 @@ Namespace UnitConversion
         Private Sub OnUnitPicked(ByVal sender As Object, ByVal e As EventArgs)
             Dim picked As String = CStr(_units.SelectedItem)
             If picked = _displayUnit Then Return
+            ChangeUnit(picked)
+            RaiseEvent UnitsChanged(Me)
+        End Sub
+
+        Private Sub ChangeUnit(ByVal picked As String)
+            If picked = _displayUnit Then Return
             Dim shown As Single = ParseValue(_value.Text)
             PreviousUnit = _displayUnit
             _displayUnit = picked
             If PreviousUnit <> "" Then DisplayValue = Convert(shown, _type, PreviousUnit, picked)
-            RaiseEvent UnitsChanged(Me)
         End Sub
 
         Private Shared Function ParseValue(ByVal text As String) As Single
