@@ -143,7 +143,7 @@ namespace eRCM_Kernel
                 }
                 if (TheLS < *(int*)(data + 202652))
                 {
-                    if (*(int*)(stepInfo + 64792) == *(int*)(stepInfo + 63928) && *(data + (TheLS + 74) * 864) == 1 && *(long*)(data + offset + 21088) == 0 && *(double*)(data + offset + 21016) <= loadLimit && loadChange <= maxChange)
+                    if (*(int*)(stepInfo + 64792) == *(int*)(stepInfo + 63928) && *(data + (TheLS + 74) * 864) == 1 && *(long*)(data + offset + 21088) == 0 && *(double*)(data + offset + 21016) <= loadLimit && Math.Abs((*(double*)(data + offset + 21016) - currentLoad) / loadScale) <= maxChange)
                     {
                         this.NextLSDown = TheLS + 1;
                     }

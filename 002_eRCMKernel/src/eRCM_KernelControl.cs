@@ -482,6 +482,7 @@ namespace eRCM_Kernel
                     if (!File.Exists(this.CurrentFilename))
                     {
                         this.CurrentFilename = str;
+                        this.InLoadMode = false;
                     }
                     else
                     {
@@ -519,6 +520,7 @@ namespace eRCM_Kernel
                         if (!this.FileLoaded)
                         {
                             this.CurrentFilename = "";
+                            this.InLoadMode = false;
                         }
                         else
                         {

@@ -111,4 +111,24 @@ public class KernelTests
         kernel.ChangeOpCondition(200, 900, 1000, 80, 110, 0, 0, 0, 0);
         Assert.Equal(2, kernel.NextLoadStepUp());
     }
+
+    // Job 13, special VVCP mode: each neighbour is judged by its own load change. At step 4 the
+    // step up changes the load by 10 % of the rating and the step down by 8 %, against 9 % allowed.
+    // A missing unit file then leaves the loaded unit answering a new torque limit.
+    [Fact]
+    public void SpecialVVCPModeJudgesEachNeighbourByItsOwnChange()
+    {
+        string unit = Path.Combine(Path.GetTempPath(), "vvcp unit.rvf");
+        File.WriteAllText(unit, File.ReadAllText(Sample(4)) + "next_step_mode = 41\nmax_change = 0.09\nstep5_group = 2\nstep6_group = 2\n");
+        var kernel = new eRCM_KernelControl();
+        kernel.eRCMViewerFilename = unit;
+        kernel.CurrentLoadStep = 4;
+        kernel.ChangeOpCondition(200, 900, 1000, 80, 110, 0, 0, 0, 0);
+        Assert.Equal(-1, kernel.NextLoadStepUp());
+        Assert.Equal(5, kernel.NextLoadStepDown());
+
+        kernel.eRCMViewerFilename = Path.Combine(Path.GetTempPath(), "no such unit.rvf");
+        kernel.TorqueLimit = 50;
+        Assert.Equal(3, kernel.NextLoadStepUp());
+    }
 }
