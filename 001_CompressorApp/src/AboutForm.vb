@@ -11,10 +11,7 @@ Public Class AboutForm
         Me.lblKernelVersion.Text = "Kernel Version: " & ReportHelpers.Controls(1).KernelVersion()
     End Sub
 
-    ''' <summary>
-    ''' The kernel version label is not in this list.
-    ''' </summary>
-    Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick, lblCopyright.MouseClick, lblPublishDate.MouseClick, lblVersion.MouseClick, Me.MouseClick
+    Private Sub PictureBox1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseClick, lblCopyright.MouseClick, lblPublishDate.MouseClick, lblVersion.MouseClick, lblKernelVersion.MouseClick, Me.MouseClick
         Me.Close()
     End Sub
 

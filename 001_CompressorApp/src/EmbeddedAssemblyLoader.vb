@@ -16,7 +16,7 @@ Public Class EmbeddedAssemblyLoader
         Using stream As System.IO.Stream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(resourceFullname)
             If stream Is Nothing Then Throw New Exception(resourceFullname & " is not found in Embedded Resources.")
             ' The resource stream must exist; a missing name throws before anything is registered.
-            assemblyBytes = New Byte(stream.Length) {}
+            assemblyBytes = New Byte(stream.Length - 1) {}
 
             stream.Read(assemblyBytes, 0, CInt(stream.Length))
             Try

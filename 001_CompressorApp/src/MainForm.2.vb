@@ -90,7 +90,7 @@ Partial Public Class MainForm
 
         OpenReportFile(".epf2", "eRCM Points Report")
 
-        AutomaticUpdater1.UpdateType = wyDay.Controls.UpdateType.Automatic
+        If mnuUpdates.Enabled Then AutomaticUpdater1.UpdateType = wyDay.Controls.UpdateType.Automatic
         Me.Opacity = 1
         Form4.Close()
     End Sub

@@ -81,6 +81,7 @@ Partial Public Class MainForm
         If _cancelRequested = False Then
             c.ShowDialog(Me)
         End If
+        c.Dispose()
     End Sub
 
     Private Sub ProcessUnitFiles()

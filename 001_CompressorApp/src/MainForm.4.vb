@@ -100,8 +100,8 @@ Partial Public Class MainForm
             Next
             If unitBHP = -1 Then
                 ReportHelpers.Points(fileIndex).Cells(49, unitIndex) = -1 'no solution - mark a bad point
-                ' -2000000000 marks every column 1 to 49 as having no value.
-                For idx = 1 To 49
+                ' -2000000000 marks every column 1 to 48 as having no value.
+                For idx = 1 To 48
                     ReportHelpers.Points(fileIndex).Cells(idx, unitIndex) = -2000000000
                 Next
                 Exit Sub

@@ -26,7 +26,7 @@ Partial Public Class MainForm
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The extension decides the loader. A file matching neither ".epf" nor ".epf2" is
             ' ignored and the current report stays.
-            If Path.GetExtension(OpenFileDialog1.FileName) = ".epf" Then
+            If LCase(Path.GetExtension(OpenFileDialog1.FileName)) = ".epf" Then
                 ' IsPrinting acts as the unsaved-changes flag. Answering No jumps to LEGEND with
                 ' the report untouched.
                 If ReportHelpers.IsPrinting = True Then
@@ -50,7 +50,7 @@ Partial Public Class MainForm
             End If
             ' A separate If, but the two extensions cannot both match, so at most one branch
             ' loads.
-            If Path.GetExtension(OpenFileDialog1.FileName) = ".epf2" Then
+            If LCase(Path.GetExtension(OpenFileDialog1.FileName)) = ".epf2" Then
                 If ReportHelpers.IsPrinting = True Then
                     msgBox = New ACI_Message_Box.ACIMsgBox
                     If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
@@ -164,6 +164,7 @@ LEGEND:
                 End If
             Next
         End If
+        key.Close()
     End Sub
 
     ''' <summary>
@@ -213,6 +214,7 @@ LEGEND:
                 End If
             Next
         End If
+        key.Close()
     End Sub
 
     ''' <summary>
@@ -292,14 +294,13 @@ LEGEND:
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
 
-        ' Runs before the dialog, so cancelling the dialog still leaves the report reset.
-        ResetReport()
-
         OpenFileDialog1.Filter = "ePointsReport Files (*.epf2)|*.epf2"
         OpenFileDialog1.FileName = ""
 
-        ' Any result other than Cancel is treated as a chosen file.
+        ' Any result other than Cancel is treated as a chosen file. Only then is the report reset,
+        ' so cancelling the dialog keeps the current one.
         If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
+            ResetReport()
             ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
             LoadBinaryFile(ReportHelpers.OutputDirectory)
             ' Keeps the path up to the last path separator, without that separator. For example,
@@ -325,12 +326,11 @@ LEGEND:
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
 
-        ResetReport()
-
         OpenFileDialog1.Filter = "ePointsReport Legacy Files (*.epf)|*.epf"
         OpenFileDialog1.FileName = ""
 
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
+            ResetReport()
             ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
 
             ' Set only on legacy loads, and before LoadTextFile, which takes no path.

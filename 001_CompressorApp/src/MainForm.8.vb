@@ -110,7 +110,7 @@ Partial Public Class MainForm
             ' The order of these writes is the layout of the .epf2 file, and a reader must read
             ' the fields back in exactly this order and type. BinaryWriter writes each string with
             ' a length prefix.
-            Using writer As New System.IO.BinaryWriter(System.IO.File.Open(fileName, IO.FileMode.OpenOrCreate, System.IO.FileAccess.Write))
+            Using writer As New System.IO.BinaryWriter(System.IO.File.Open(fileName, IO.FileMode.Create, System.IO.FileAccess.Write))
                 'Signature
                 Call writer.Write("ACI's eRCM Points Report")
 
@@ -135,9 +135,9 @@ Partial Public Class MainForm
                 With Grid1
                     For rowIndex = 0 To .RowCount - 1
                         ' Column 0 is skipped; only columns 1 onward are saved, row by row, as
-                        ' strings.
+                        ' strings. A cell with no value is saved as an empty string.
                         For columnIndex = 1 To .ColumnCount - 1
-                            Call writer.Write(CStr(.Item(columnIndex, rowIndex).Value))
+                            Call writer.Write(System.Convert.ToString(.Item(columnIndex, rowIndex).Value))
                         Next
                     Next
                 End With
@@ -156,9 +156,12 @@ Partial Public Class MainForm
             Dim message As String
             message = "An error occured writing to file " & fileName & vbCrLf
             message = message & "This is a non fatal error, but the file was NOT written to correctly."
+            Dim errorBox As New ACI_Message_Box.ACIMsgBox
+            errorBox.Display(message, vbOKOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
+            ' The changes stay marked as unsaved.
+            Exit Sub
         End Try
 
-        ' This runs whether or not the write succeeded.
         ReportHelpers.IsPrinting = False
     End Sub
 

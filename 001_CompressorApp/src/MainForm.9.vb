@@ -126,8 +126,7 @@ Partial Public Class MainForm
         End If ' end if... inseting a row 
 
         ' pasting action
-        If e.KeyCode = Keys.V Then
-            ' This fires for V with any modifier, including none, when the grid itself has focus.
+        If e.KeyCode = Keys.V AndAlso e.Modifiers = Keys.Control Then
             PasteFromClipboard(Grid1)
         End If ' end if.... pasting action 
 
@@ -202,7 +201,10 @@ Partial Public Class MainForm
                 Exit Sub
             End If
         End If
-        ReportHelpers.IsPrinting = True
+        ' Only the edits above mark the data as changed; moving about the grid does not.
+        If e.KeyCode = Keys.Back OrElse e.KeyCode = Keys.Delete OrElse (e.KeyCode = Keys.Insert AndAlso e.Modifiers = Keys.Shift) OrElse (e.KeyCode = Keys.V AndAlso e.Modifiers = Keys.Control) OrElse ((e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) AndAlso e.Modifiers = Keys.Alt) Then
+            ReportHelpers.IsPrinting = True
+        End If
     End Sub
     Private Sub PasteFromClipboard(ByVal grid As DataGridView)
 
@@ -217,6 +219,8 @@ Partial Public Class MainForm
         lines = Split(Clipboard.GetText, vbCrLf)
         Dim lastLine As Integer
         lastLine = lines.GetUpperBound(0)
+        ' The line break that closes the last row starts no row of its own.
+        If lastLine > 0 AndAlso lines(lastLine) = "" Then lastLine = lastLine - 1
 
         Dim cells As String()
         With grid
@@ -230,14 +234,15 @@ Partial Public Class MainForm
                 For cellIndex = 0 To cells.GetUpperBound(0)
                     cellText = cells(cellIndex)
 
+                    ' A read-only cell takes its field and keeps its own value.
                     If Not .Item(colIndex, rowIndex).ReadOnly Then
                         .Item(colIndex, rowIndex).Value = cellText
-                        colIndex = colIndex + 1
+                    End If
+                    colIndex = colIndex + 1
 
-                        ' Fields beyond the last column are dropped.
-                        If colIndex > (.ColumnCount - 1) Then
-                            Exit For
-                        End If
+                    ' Fields beyond the last column are dropped.
+                    If colIndex > (.ColumnCount - 1) Then
+                        Exit For
                     End If
 
                 Next cellIndex
@@ -422,6 +427,9 @@ Partial Public Class MainForm
                 End If
                 If counter = 8 Then
                     Grid1.Rows.RemoveAt(irowIndex)
+                    ' A blank row at the bottom keeps the grid's row count, which a saved
+                    ' project's layout rests on.
+                    Grid1.Rows.Add()
                 End If
 
             Next icolumnIndex

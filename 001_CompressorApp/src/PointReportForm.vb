@@ -239,11 +239,13 @@ Public Class PointReportForm
         Dim charactersOnPage As Integer = 0
         Dim linesPerPage As Integer = 0
 
-        'Calculate the number of characters per page
-        e.Graphics.MeasureString(printText, New Font("Courier New", 9.0), e.MarginBounds.Size, StringFormat.GenericTypographic, charactersOnPage, linesPerPage)
+        Using printFont As New Font("Courier New", 9.0)
+            'Calculate the number of characters per page
+            e.Graphics.MeasureString(printText, printFont, e.MarginBounds.Size, StringFormat.GenericTypographic, charactersOnPage, linesPerPage)
 
-        ' Draw the content of the page.
-        e.Graphics.DrawString(printText, New Font("Courier New", 9.0), Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+            ' Draw the content of the page.
+            e.Graphics.DrawString(printText, printFont, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+        End Using
 
         ' Remove the portion of the report string that has been printed.
         printText = printText.Substring(charactersOnPage)

@@ -21,11 +21,11 @@ Partial Module ReportHelpers
             Exit Function
         End If
 
-        tstring = ""
+        tstring = Pathname
         tarr = Split(Pathname, "\", -1)
         ' Replaces the middle segments with "..." one at a time, from left to right, and keeps the
         ' first and last segments. For example, "C:\a\b\c.txt" can become "C:\...\b\c.txt". If the
-        ' path has fewer than three segments, the loop never runs and an empty string is returned.
+        ' path has fewer than three segments, the loop never runs and the path is returned whole.
         ' The result can still exceed maxlength.
         For n = 1 To UBound(tarr) - 1
             tarr(n) = "..."

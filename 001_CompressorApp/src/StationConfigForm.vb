@@ -184,7 +184,7 @@ Public Class StationConfigForm
                     For lCol = Grid1.CurrentCell.ColumnIndex To Grid1.ColumnCount - 1
                         If counter > sArr.GetUpperBound(0) Then Exit For
                         ' A field with a line break fills this cell with the text before it and
-                        ' column 1 of the next row with the text after, then ends this row.
+                        ' column 1 of the next row with the text after, if any, then ends this row.
                         If sArr(counter).Contains(vbCrLf) Then
                             cell2 = sArr(counter)
                             cell2 = cell2.Substring(0, cell2.IndexOf(vbCrLf))
@@ -193,7 +193,7 @@ Public Class StationConfigForm
                             cell2 = cell2.Substring(cell2.IndexOf(vbLf), cell2.Length - cell2.IndexOf(vbLf))
 
                             If lRow + 1 > Grid1.RowCount - 1 Then Exit For
-                            Grid1.Item(1, lRow + 1).Value = cell2.Replace(vbLf, "")
+                            If cell2 <> vbLf Then Grid1.Item(1, lRow + 1).Value = cell2.Replace(vbLf, "")
 
                             counter += 1
                             Grid1.CurrentCell = Grid1.Item(2, lRow)

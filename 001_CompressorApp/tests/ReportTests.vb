@@ -30,6 +30,13 @@ Public Class ReportTests
         picker.Controls.OfType(Of ComboBox)().Single().SelectedItem = unit
     End Sub
 
+    ''' <summary>Presses Ctrl+V in a grid, as the user does.</summary>
+    Private Shared Sub PasteInto(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer, ByVal text As String)
+        Clipboard.SetText(text)
+        grid.CurrentCell = grid(column, row)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Control Or Keys.V)})
+    End Sub
+
     Private Shared Function Said(ByVal key As String) As Boolean
         Return StartTests.Answered.Any(Function(t) t.Contains(ReportHelpers.Resources.GetString(key)))
     End Function
@@ -116,7 +123,9 @@ Public Class ReportTests
         Next
         EnterPoint(0, "5", "31", "27", "43")
         _main.mnuMaxAllowedLoad.PerformClick()
-        Dim file As String = Path.Combine(Path.GetTempPath(), "saved project.epf2")
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "saved projects")
+        Directory.CreateDirectory(folder)
+        Dim file As String = Path.Combine(folder, "saved project.epf2")
         IO.File.Delete(file)
         StartTests.FileToChoose = file
         _main.mnuSaveAs.PerformClick()
@@ -133,6 +142,11 @@ Public Class ReportTests
             Next
             Assert.Equal(Sample("Unit #2.rvf"), ReportHelpers.Layout.Labels(1).Key)
             Assert.True(reopened.mnuMaxAllowedLoad.Checked)
+
+            ' A save that fails says so.
+            Directory.Delete(folder, True)
+            reopened.mnuSave.PerformClick()
+            Assert.Contains(StartTests.Answered, Function(t) t.Contains("An error occured writing to file " & file))
         Finally
             reopened.Close()
         End Try
@@ -168,6 +182,44 @@ Public Class ReportTests
         Assert.Equal("80", CStr(_main.Grid1(3, 0).Value))
     End Sub
 
+    ' Job 3: a row pasted from a spreadsheet, which ends in a line break, fills only its own row,
+    ' in the points grid and in the station's unit grid (job 2).
+    <Fact>
+    Public Sub PastedRowFillsOnlyItsOwnRow()
+        EnterPoint(1, "55", "400")
+        PasteInto(_main.Grid1, 1, 0, "60" & vbTab & "450" & vbCrLf)
+        Assert.Equal("450", CStr(_main.Grid1(2, 0).Value))
+        Assert.Equal("55", CStr(_main.Grid1(1, 1).Value))
+
+        Dim station As StationConfigForm = CompressorApp.My.MyProject.Forms.StationConfigForm
+        station.Show()
+        PasteInto(station.Grid1, 1, 0, "Station A" & vbCrLf)
+        station.cmdContinue.PerformClick()
+        Assert.Equal("Station A", ReportHelpers.Layout.Labels(1).Value)
+        Assert.Equal("Model #2", ReportHelpers.Layout.Labels(2).Value)
+    End Sub
+
+    ' Job 3: Remove Empty Rows closes the gaps between points, and the project saved after it opens
+    ' again with the same points.
+    <Fact>
+    Public Sub RemovingEmptyRowsKeepsTheProjectReadable()
+        EnterPoint(0, "60", "450", "80")
+        EnterPoint(2, "65", "400", "80")
+        _main.mnuRemoveEmptyRows.PerformClick()
+        Assert.Equal("65", CStr(_main.Grid1(1, 1).Value))
+        Assert.Equal("# 10000", CStr(_main.Grid1(0, _main.Grid1.RowCount - 1).Value))
+
+        Dim file As String = Path.Combine(Path.GetTempPath(), "saved projects", "saved project.epf2")
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        IO.File.Delete(file)
+        StartTests.FileToChoose = file
+        _main.mnuSaveAs.PerformClick()
+        _main.mnuRecentFile1.Text = file
+        _main.mnuRecentFile1.PerformClick()
+        Assert.Equal("65", CStr(_main.Grid1(1, 1).Value))
+        Assert.Equal("psiG", ReportHelpers.Layout.Title)
+    End Sub
+
     ' The refusals the program makes: no points, a specified flow of zero, a file that is no unit
     ' file; and the warning where a unit file's base conditions differ from the station's.
     <Fact>
@@ -178,6 +230,12 @@ Public Class ReportTests
         ConfigureStation(Sample("Unit #1.rvf"))
         _main.cmdMakeReports.PerformClick()
         Assert.True(Said("sNoOpPoints"))
+
+        ' A point no speed and load step can run is marked bad.
+        EnterPoint(0, "80", "900", "80")
+        _main.cmdMakeReports.PerformClick()
+        Assert.Equal(-1, CInt(ReportHelpers.Points(1).Cells(49, 1)))
+        Assert.Equal("N", StartTests.Reports.Last()(48, 2))
 
         _main.mnuSpecFlow.PerformClick()
         Assert.True(Said("sBadFlow"))
