@@ -318,10 +318,10 @@ Partial Public Class MainForm
         'Save the file name for saving when Save is selected.
         ReportHelpers.OutputDirectory = fileName
 
-        Dim extension As String = Path.GetExtension(fileName)
+        Dim extension As String = LCase(Path.GetExtension(fileName))
 
-        ' The comparison is case sensitive. Any other extension leaves the program reset with
-        ' nothing loaded.
+        ' The extension is compared in lower case. Any other extension leaves the program reset
+        ' with nothing loaded.
         If extension = ".epf" Then LoadTextFile()
 
         If extension = ".epf2" Then LoadBinaryFile(fileName)

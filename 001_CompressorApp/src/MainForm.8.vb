@@ -170,7 +170,7 @@ Partial Public Class MainForm
         Grid1.EndEdit()
         ' A path ending in .epf is cleared so that Save asks for a new .epf2 name instead of
         ' writing this layout over it.
-        If System.IO.Path.GetExtension(ReportHelpers.OutputDirectory) = ".epf" Then
+        If LCase(System.IO.Path.GetExtension(ReportHelpers.OutputDirectory)) = ".epf" Then
             ReportHelpers.OutputDirectory = ""
         End If
         If Trim(ReportHelpers.OutputDirectory) = "" Then

@@ -25,6 +25,8 @@ Public Class StartTests
         Answered.Clear()
         Reports.Clear()
         AnswerNo = False
+        ' Each test starts with an empty recent-files list, whatever earlier runs left.
+        Registry.CurrentUser.CreateSubKey(KeyName).DeleteValue("Recent Files", False)
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick, Sub()
                                    For Each shown As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal).ToList()
