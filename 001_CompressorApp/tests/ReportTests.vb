@@ -8,6 +8,9 @@ Public Class ReportTests
     Private ReadOnly _answers As Timer = StartTests.AnswerDialogs()
     Private ReadOnly _main As MainForm = StartTests.StartMainWindow()
 
+    ''' <summary>The one path the tests save a project to, so it stays on top of the recent files.</summary>
+    Private Shared ReadOnly SavedProject As String = Path.Combine(Path.GetTempPath(), "saved projects", "saved project.epf2")
+
     Private Shared Function Sample(ByVal name As String) As String
         Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
     End Function
@@ -123,9 +126,8 @@ Public Class ReportTests
         Next
         EnterPoint(0, "5", "31", "27", "43")
         _main.mnuMaxAllowedLoad.PerformClick()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "saved projects")
-        Directory.CreateDirectory(folder)
-        Dim file As String = Path.Combine(folder, "saved project.epf2")
+        Dim file As String = SavedProject
+        Dim folder As String = Directory.CreateDirectory(Path.GetDirectoryName(file)).FullName
         IO.File.Delete(file)
         StartTests.FileToChoose = file
         _main.mnuSaveAs.PerformClick()
@@ -209,7 +211,7 @@ Public Class ReportTests
         Assert.Equal("65", CStr(_main.Grid1(1, 1).Value))
         Assert.Equal("# 10000", CStr(_main.Grid1(0, _main.Grid1.RowCount - 1).Value))
 
-        Dim file As String = Path.Combine(Path.GetTempPath(), "saved projects", "saved project.epf2")
+        Dim file As String = SavedProject
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         IO.File.Delete(file)
         StartTests.FileToChoose = file
