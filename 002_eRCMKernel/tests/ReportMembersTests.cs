@@ -3,7 +3,7 @@ using System.IO;
 using eRCM_Kernel;
 using Xunit;
 
-// The members the points report calls, driven as MainForm.4 and MainForm.8 drive them.
+// The members the points report calls, driven as MainForm.UnitPerformance and MainForm.SaveAndViewerFiles drive them.
 public class ReportMembersTests
 {
     private static eRCM_KernelControl LoadAsStation(int unit)

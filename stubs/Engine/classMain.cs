@@ -1,7 +1,7 @@
 // Stand-in for the compressor performance engine's unit data model. The real engine cannot be
 // had; this holds only the members that eRCM_KernelControl reads and writes. Its state lives in
 // one unmanaged block so that the kernel's named reads (eRCM_KernelControl.cs) and its byte-offset
-// reads (eRCM_KernelControl.2.cs) reach the same memory.
+// reads (eRCM_KernelControl.NextLoadSteps.cs) reach the same memory.
 using System;
 using System.Runtime.InteropServices;
 
@@ -68,7 +68,7 @@ namespace eRCM_Kernel
 
         public static explicit operator byte*(classMain main) => main.block;
 
-        // Shared with eRCM_KernelControl.2.cs through these offsets.
+        // Shared with eRCM_KernelControl.NextLoadSteps.cs through these offsets.
         public BlockArray<double> LSLoad => new BlockArray<double>(block + 20936, 80);
         public BlockArray<double> LSFlow => new BlockArray<double>(block + 20944, 80);
         public BlockArray<long> LSErrorFlags => new BlockArray<long>(block + 21008, 80);
