@@ -27,21 +27,21 @@ Partial Public Class MainForm
             ' The extension decides the loader. A file matching neither ".epf" nor ".epf2" is
             ' ignored and the current report stays.
             If LCase(Path.GetExtension(OpenFileDialog1.FileName)) = ".epf" Then
-                ' IsPrinting acts as the unsaved-changes flag. Answering No jumps to LEGEND with
+                ' DataChanged marks unsaved changes. Answering No jumps to LEGEND with
                 ' the report untouched.
-                If ReportHelpers.IsPrinting = True Then
+                If ReportHelpers.DataChanged = True Then
                     msgBox = New ACI_Message_Box.ACIMsgBox
                     If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
                 End If
-                ' Reset comes before OutputDirectory is set and the file loads, so no old report
+                ' Reset comes before ProjectPath is set and the file loads, so no old report
                 ' data mixes into the loaded one.
                 ResetReport()
-                ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
-                ' LoadTextFile takes no path, so the file name and OutputDirectory must be set
+                ReportHelpers.ProjectPath = OpenFileDialog1.FileName
+                ' LoadTextFile takes no path, so the file name and ProjectPath must be set
                 ' before it runs.
-                _currentFileName = Path.GetFileNameWithoutExtension(ReportHelpers.OutputDirectory)
+                _currentFileName = Path.GetFileNameWithoutExtension(ReportHelpers.ProjectPath)
                 LoadTextFile()
-                Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)
+                Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.ProjectPath, 50)
                 ' Offers to save the legacy report in the current format by running the Save As
                 ' menu's own Click handler.
                 If msgBox.Display(ReportHelpers.Resources.GetString("sLegacyImport"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.Yes Then
@@ -51,14 +51,14 @@ Partial Public Class MainForm
             ' A separate If, but the two extensions cannot both match, so at most one branch
             ' loads.
             If LCase(Path.GetExtension(OpenFileDialog1.FileName)) = ".epf2" Then
-                If ReportHelpers.IsPrinting = True Then
+                If ReportHelpers.DataChanged = True Then
                     msgBox = New ACI_Message_Box.ACIMsgBox
                     If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
                 End If
                 ResetReport()
-                ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
-                LoadBinaryFile(ReportHelpers.OutputDirectory)
-                Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)
+                ReportHelpers.ProjectPath = OpenFileDialog1.FileName
+                LoadBinaryFile(ReportHelpers.ProjectPath)
+                Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.ProjectPath, 50)
             End If
         End If
 LEGEND:
@@ -271,7 +271,7 @@ LEGEND:
         mnuNew.Click
 
         Dim msgBox As New ACIMsgBox
-        If ReportHelpers.IsPrinting = True Then
+        If ReportHelpers.DataChanged = True Then
             msgBox = New ACI_Message_Box.ACIMsgBox
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
@@ -289,7 +289,7 @@ LEGEND:
 
         Dim msgBox As New ACI_Message_Box.ACIMsgBox
 
-        If ReportHelpers.IsPrinting = True Then
+        If ReportHelpers.DataChanged = True Then
             msgBox = New ACI_Message_Box.ACIMsgBox
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
@@ -301,13 +301,13 @@ LEGEND:
         ' so cancelling the dialog keeps the current one.
         If OpenFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
             ResetReport()
-            ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
-            LoadBinaryFile(ReportHelpers.OutputDirectory)
+            ReportHelpers.ProjectPath = OpenFileDialog1.FileName
+            LoadBinaryFile(ReportHelpers.ProjectPath)
             ' Keeps the path up to the last path separator, without that separator. For example,
             ' "C:\Reports\May.epf2" gives "C:\Reports".
             AddRecentPlace(Strings.Left(OpenFileDialog1.FileName, OpenFileDialog1.FileName.LastIndexOf(Path.DirectorySeparatorChar)))
-            AddRecentFile(ReportHelpers.OutputDirectory)
-            Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)
+            AddRecentFile(ReportHelpers.ProjectPath)
+            Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.ProjectPath, 50)
         End If
 LEGEND:
     End Sub
@@ -321,7 +321,7 @@ LEGEND:
 
         Dim msgBox As New ACIMsgBox
 
-        If ReportHelpers.IsPrinting = True Then
+        If ReportHelpers.DataChanged = True Then
             msgBox = New ACI_Message_Box.ACIMsgBox
             If msgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.No Then GoTo LEGEND
         End If
@@ -331,15 +331,15 @@ LEGEND:
 
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
             ResetReport()
-            ReportHelpers.OutputDirectory = OpenFileDialog1.FileName
+            ReportHelpers.ProjectPath = OpenFileDialog1.FileName
 
             ' Set only on legacy loads, and before LoadTextFile, which takes no path.
-            _currentFileName = Path.GetFileNameWithoutExtension(ReportHelpers.OutputDirectory)
+            _currentFileName = Path.GetFileNameWithoutExtension(ReportHelpers.ProjectPath)
             LoadTextFile()
             AddRecentPlace(Strings.Left(OpenFileDialog1.FileName, OpenFileDialog1.FileName.LastIndexOf(Path.DirectorySeparatorChar)))
-            AddRecentFile(ReportHelpers.OutputDirectory)
+            AddRecentFile(ReportHelpers.ProjectPath)
 
-            Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)
+            Text = _baseTitle + " File: " + ReportHelpers.ShortenPath(ReportHelpers.ProjectPath, 50)
             ' The recent lists already hold the legacy path at this point, whether or not the user
             ' saves in the new format.
             If msgBox.Display(ReportHelpers.Resources.GetString("sLegacyImport"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo")) = DialogResult.Yes Then

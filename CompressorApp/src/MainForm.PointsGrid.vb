@@ -6,7 +6,7 @@ Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' When _forceClose is True the user is never asked. Otherwise ReportHelpers.IsPrinting works
+    ''' When _forceClose is True the user is never asked. Otherwise ReportHelpers.DataChanged works
     ''' as the unsaved-changes flag: it is set by OnCellKeyPress and OnGridKeyDown, and answering No
     ''' cancels the close.
     ''' </summary>
@@ -20,7 +20,7 @@ Partial Public Class MainForm
                 Application.OpenForms(formIndex).Close()
             Next formIndex
         Else
-            If ReportHelpers.IsPrinting Then
+            If ReportHelpers.DataChanged Then
                 If (MsgBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning"), MsgBoxStyle.YesNo, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo"), "", Nothing, Nothing)) = MsgBoxResult.No Then
                     ' Cancelling here also leaves every other open form open, since the loop below
                     ' is skipped.
@@ -67,7 +67,7 @@ Partial Public Class MainForm
             End Select
             ' This runs for rejected characters too, so any key other than Backspace or Escape
             ' marks the data as changed.
-            ReportHelpers.IsPrinting = True
+            ReportHelpers.DataChanged = True
         End If
     End Sub
 #Region "Grid 1"
@@ -203,7 +203,7 @@ Partial Public Class MainForm
         End If
         ' Only the edits above mark the data as changed; moving about the grid does not.
         If e.KeyCode = Keys.Back OrElse e.KeyCode = Keys.Delete OrElse (e.KeyCode = Keys.Insert AndAlso e.Modifiers = Keys.Shift) OrElse (e.KeyCode = Keys.V AndAlso e.Modifiers = Keys.Control) OrElse ((e.KeyCode = Keys.Up OrElse e.KeyCode = Keys.Down) AndAlso e.Modifiers = Keys.Alt) Then
-            ReportHelpers.IsPrinting = True
+            ReportHelpers.DataChanged = True
         End If
     End Sub
     Private Sub PasteFromClipboard(ByVal grid As DataGridView)
@@ -264,13 +264,13 @@ Partial Public Class MainForm
 #Region "Units Handling"
     ''' <summary>
     ''' The display units are always saved to the layout. The grid values are converted only when
-    ''' ReportHelpers.IsLoaded is False. Only pressure (kind 1) and temperature (kind 2) have grid
+    ''' ReportHelpers.LoadingFile is False. Only pressure (kind 1) and temperature (kind 2) have grid
     ''' columns; flow, load and fuel rate are only stored.
     ''' </summary>
     Private Sub OnUnitConvertChanged(ByVal sender As Object)
         Dim msgBox As New ACI_Message_Box.ACIMsgBox
         SaveDisplayUnits()
-        If Not ReportHelpers.IsLoaded Then
+        If Not ReportHelpers.LoadingFile Then
             If sender Is UnitConvertPressure Then
                 ConvertColumnUnits(1)
             ElseIf sender Is UnitConvertTemperature Then
@@ -280,12 +280,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub SaveDisplayUnits()
-        Dim layoutSettings = ReportHelpers.Layout
-        ReportHelpers.Layout.Footer = UnitConvertFlow.DisplayUnit
-        ReportHelpers.Layout.Prefix = UnitConvertLoad.DisplayUnit
-        ReportHelpers.Layout.Header = UnitConvertTemperature.DisplayUnit
-        ReportHelpers.Layout.Title = UnitConvertPressure.DisplayUnit
-        ReportHelpers.Layout.Suffix = UnitConvertFuelRate.DisplayUnit
+        ReportHelpers.Layout.FlowUnit = UnitConvertFlow.DisplayUnit
+        ReportHelpers.Layout.PowerUnit = UnitConvertLoad.DisplayUnit
+        ReportHelpers.Layout.TemperatureUnit = UnitConvertTemperature.DisplayUnit
+        ReportHelpers.Layout.PressureUnit = UnitConvertPressure.DisplayUnit
+        ReportHelpers.Layout.FuelRateUnit = UnitConvertFuelRate.DisplayUnit
     End Sub
 
     'handles the unit changes to the grid
@@ -297,12 +296,12 @@ Partial Public Class MainForm
         ' 2. The header text is rebuilt from the newly saved layout unit.
         If unitKind = 2 Then
             'Temperature
-            Grid1.Columns(3).HeaderText = "Ts1 (" & ReportHelpers.Layout.Header & ")"
-            Grid1.Columns(4).HeaderText = "Ts2 (" & ReportHelpers.Layout.Header & ")"
-            Grid1.Columns(5).HeaderText = "Ts3 (" & ReportHelpers.Layout.Header & ")"
-            Grid1.Columns(6).HeaderText = "Ts4 (" & ReportHelpers.Layout.Header & ")"
-            Grid1.Columns(7).HeaderText = "Ts5 (" & ReportHelpers.Layout.Header & ")"
-            Grid1.Columns(8).HeaderText = "Ts6 (" & ReportHelpers.Layout.Header & ")"
+            Grid1.Columns(3).HeaderText = "Ts1 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+            Grid1.Columns(4).HeaderText = "Ts2 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+            Grid1.Columns(5).HeaderText = "Ts3 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+            Grid1.Columns(6).HeaderText = "Ts4 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+            Grid1.Columns(7).HeaderText = "Ts5 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+            Grid1.Columns(8).HeaderText = "Ts6 (" & ReportHelpers.Layout.TemperatureUnit & ")"
 
             For colIndex = 3 To grid.ColumnCount - 1
                 For rowIndex = 0 To grid.RowCount - 1
@@ -319,8 +318,8 @@ Partial Public Class MainForm
 
         ElseIf unitKind = 1 Then
             'Pressure
-            Grid1.Columns(1).HeaderText = "Ps (" & ReportHelpers.Layout.Title & ")"
-            Grid1.Columns(2).HeaderText = "Pd (" & ReportHelpers.Layout.Title & ")"
+            Grid1.Columns(1).HeaderText = "Ps (" & ReportHelpers.Layout.PressureUnit & ")"
+            Grid1.Columns(2).HeaderText = "Pd (" & ReportHelpers.Layout.PressureUnit & ")"
 
             For colIndex = 1 To 2
                 For rowIndex = 0 To grid.RowCount - 1
@@ -434,7 +433,7 @@ Partial Public Class MainForm
 
             Next icolumnIndex
         Next irowIndex
-        ' Labels are rewritten after removal so the numbering has no gaps. Index 0 becomes "# 01",
+        ' Units are rewritten after removal so the numbering has no gaps. Index 0 becomes "# 01",
         ' 9 becomes "# 10", and 99 becomes "# 100".
         For irowIndex = 0 To Grid1.RowCount - 1
             Grid1(0, irowIndex).Value = "# " & Format(irowIndex + 1, "00")

@@ -15,8 +15,8 @@ Partial Public Class MainForm
 
         TextBox1.SelectionStart = 0 : TextBox1.SelectionLength = 0 : TextBox1.Select()
         ' Index 10 and up selects the load-step calculation (see ProcessUnitFiles), which cannot
-        ' run unless Scale is positive.
-        If ReportHelpers.SelectedIndex >= 10 And ReportHelpers.Scale <= 0 Then
+        ' run unless SpecifiedFlow is positive.
+        If ReportHelpers.CalculationMethod >= 10 And ReportHelpers.SpecifiedFlow <= 0 Then
             b.Display(ReportHelpers.Resources.GetString("sNoFlow"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
@@ -24,9 +24,9 @@ Partial Public Class MainForm
             b.Display(ReportHelpers.Resources.GetString("sNoUnits"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
-        ' CurrentPage ends as the number of the last grid row with a suction value, not a count of
+        ' PointCount ends as the number of the last grid row with a suction value, not a count of
         ' filled rows; blank rows before it are still processed later.
-        ReportHelpers.CurrentPage = 0
+        ReportHelpers.PointCount = 0
         ClearPointData()
         With Grid1
             ' Grid row a-1 feeds Points(a), so points are numbered from 1. The grid's last row is
@@ -34,20 +34,20 @@ Partial Public Class MainForm
             For a = 1 To (.RowCount - 1)
                 ' Only the suction column decides whether a row is an operating point.
                 If (.Item(1, a - 1).Value <> "") Then
-                    ReportHelpers.CurrentPage = a
+                    ReportHelpers.PointCount = a
                     ' Inputs are stored in psiG and deg F whatever units are on display.
-                    ReportHelpers.Points(a).X = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(1, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
-                    ReportHelpers.Points(a).Y = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(2, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
-                    ReportHelpers.Points(a).Values(1) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(3, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Values(2) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(4, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Values(3) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(5, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Values(4) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(6, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Values(5) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(7, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
-                    ReportHelpers.Points(a).Values(6) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(8, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).SuctionPressure = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(1, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
+                    ReportHelpers.Points(a).DischargePressure = UnitConvertPressure.Convert(ReportHelpers.ParseFloatOrZero(.Item(2, a - 1).Value), UnitConversion.UnitTypeEnum.TypePressure, UnitConvertPressure.DisplayUnit, "psiG")
+                    ReportHelpers.Points(a).SuctionTemperature(1) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(3, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).SuctionTemperature(2) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(4, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).SuctionTemperature(3) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(5, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).SuctionTemperature(4) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(6, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).SuctionTemperature(5) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(7, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
+                    ReportHelpers.Points(a).SuctionTemperature(6) = UnitConvertTemperature.Convert(ReportHelpers.ParseFloatOrZero(.Item(8, a - 1).Value), UnitConversion.UnitTypeEnum.TypeTemperature, UnitConvertTemperature.DisplayUnit, "deg F")
                 End If
             Next a
         End With
-        If ReportHelpers.CurrentPage <= 0 Then
+        If ReportHelpers.PointCount <= 0 Then
             b.Display(ReportHelpers.Resources.GetString("sNoOpPoints"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
@@ -57,21 +57,21 @@ Partial Public Class MainForm
         Grid1.Enabled = False
         _cancelRequested = False
         ProgressBar1.Value = 0
-        ReportHelpers.PageCount = 0
+        ReportHelpers.UnitFileCount = 0
         For a = 0 To 10
-            ReportHelpers.PageDirty(a) = False
+            ReportHelpers.UnitCalculated(a) = False
         Next a
         With ListBox1
             For a = 1 To .Items.Count
-                If IO.File.Exists(ReportHelpers.Layout.Labels(a).Key) Then
-                    ReportHelpers.PageCount = ReportHelpers.PageCount + 1
-                    ReportHelpers.PageDirty(a) = True
+                If IO.File.Exists(ReportHelpers.Layout.Units(a).FileName) Then
+                    ReportHelpers.UnitFileCount = ReportHelpers.UnitFileCount + 1
+                    ReportHelpers.UnitCalculated(a) = True
                 End If
             Next a
         End With
         ' One progress step per point per unit file, e.g. 3 points and 2 existing files give a
         ' maximum of 6.
-        ProgressBar1.Maximum = ReportHelpers.CurrentPage * ReportHelpers.PageCount
+        ProgressBar1.Maximum = ReportHelpers.PointCount * ReportHelpers.UnitFileCount
         Panel1.Visible = True
         ProcessUnitFiles()
         cmdMakeReports.Enabled = True
@@ -91,13 +91,13 @@ Partial Public Class MainForm
         Dim b As Integer
         Dim c As Integer
 
-        For b = 1 To ReportHelpers.CurrentPage
+        For b = 1 To ReportHelpers.PointCount
             With ListBox1
                 For a = 1 To .Items.Count
-                    ' This is the same existence test used to count PageCount, so the steps match
+                    ' This is the same existence test used to count UnitFileCount, so the steps match
                     ' the progress bar maximum.
-                    If IO.File.Exists(ReportHelpers.Layout.Labels(a).Key) Then
-                        If ReportHelpers.SelectedIndex < 10 Then
+                    If IO.File.Exists(ReportHelpers.Layout.Units(a).FileName) Then
+                        If ReportHelpers.CalculationMethod < 10 Then
                             Call CalculateUnitPerformance(a, b)
                         Else
                             Call ComputeLoadStepResults(a, b)

@@ -243,21 +243,21 @@ Partial Public Class MainForm
         For row = 1 To Grid1.RowCount - 1
             With ReportHelpers.Points(row)
 
-                .Y = 0
-                .X = 0
+                .DischargePressure = 0
+                .SuctionPressure = 0
 
-                .Values(1) = 0
-                .Values(2) = 0
-                .Values(3) = 0
-                .Values(4) = 0
-                .Values(5) = 0
-                .Values(6) = 0
+                .SuctionTemperature(1) = 0
+                .SuctionTemperature(2) = 0
+                .SuctionTemperature(3) = 0
+                .SuctionTemperature(4) = 0
+                .SuctionTemperature(5) = 0
+                .SuctionTemperature(6) = 0
 
-                ' Cells is cleared over 47 by 10 starting at 1; any index 0 entries are left
+                ' Results is cleared over 47 by 10 starting at 1; any index 0 entries are left
                 ' untouched.
                 For i = 1 To 47
                     For j = 1 To 10
-                        .Cells(i, j) = 0
+                        .Results(i, j) = 0
                     Next
                 Next
 
@@ -287,7 +287,7 @@ Partial Public Class MainForm
             Exit Sub
         End If
 
-        If ReportHelpers.IsPrinting = True Then
+        If ReportHelpers.DataChanged = True Then
             Dim warningBox As New ACIMsgBox
             ' A return of 7 cancels the open and keeps the current report.
             If warningBox.Display(ReportHelpers.Resources.GetString("sNotSavedWarning2"), 4, ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sYes"), ReportHelpers.Resources.GetString("sNo"), "") = 7 Then
@@ -316,7 +316,7 @@ Partial Public Class MainForm
         ResetReport()
 
         'Save the file name for saving when Save is selected.
-        ReportHelpers.OutputDirectory = fileName
+        ReportHelpers.ProjectPath = fileName
 
         Dim extension As String = LCase(Path.GetExtension(fileName))
 
@@ -338,13 +338,13 @@ Partial Public Class MainForm
         Dim messageDialog As New ACIMsgBox
 
         ' Stays True for the whole load and is cleared only after a successful load.
-        ReportHelpers.IsLoaded = True
+        ReportHelpers.LoadingFile = True
 
         Try
             ' Create an instance of StreamReader to read from a file.
             ' The using statement also closes the StreamReader.
 
-            Dim reader As New StreamReader(File.Open(ReportHelpers.OutputDirectory, FileMode.Open, FileAccess.Read))
+            Dim reader As New StreamReader(File.Open(ReportHelpers.ProjectPath, FileMode.Open, FileAccess.Read))
 
             Using (reader)
 
@@ -352,9 +352,9 @@ Partial Public Class MainForm
 
                     'Read the project information.
 
-                    .Margin = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
-                    .Padding = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
-                    .Spacing = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
+                    .AtmPressure = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
+                    .BasePressure = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
+                    .BaseTemperature = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
 
                     'Empty the ListBox that displays the file names.
 
@@ -375,7 +375,7 @@ Partial Public Class MainForm
 
                                 'Add code to strip off last word following underline "_" in file and add PR to determine if the
                                 'file is in PR1.5 format. Append the software version PR to "..\Project File Names\" to create file path
-                                text = ReportHelpers.GetPathPart(ReportHelpers.OutputDirectory, True) & ReportHelpers.GetPathPart(text, False)
+                                text = ReportHelpers.GetPathPart(ReportHelpers.ProjectPath, True) & ReportHelpers.GetPathPart(text, False)
 
                                 ' Second try, rebuilt from path parts of the project file and the
                                 ' stored name. If that also fails, the label is blanked and the
@@ -384,27 +384,27 @@ Partial Public Class MainForm
 
                                     'No file found with same name as project or in the .\PR1.5\Project File Names
                                     'directory. Add file with a comment that it cannot be opened and force a save.
-                                    .Labels(i).Key = ""
+                                    .Units(i).FileName = ""
                                     messageDialog.Display(ReportHelpers.Resources.GetString("sFileFindError") & vbCrLf & vbCrLf & text, 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
 
                                 Else
                                     'Appended the software version, file found and loading.
-                                    .Labels(i).Key = text
+                                    .Units(i).FileName = text
                                 End If
                             Else
                                 'File found and loading.
-                                .Labels(i).Key = text
+                                .Units(i).FileName = text
                             End If
                         End If
 
                         'Read the comment.
                         text = reader.ReadLine
-                        .Labels(i).Value = Trim(text)
+                        .Units(i).ModelName = Trim(text)
 
-                        If Trim(.Labels(i).Key) <> "" Then
+                        If Trim(.Units(i).FileName) <> "" Then
 
                             'Display the cylinder number, comment and file name.
-                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Labels(i).Value) & " (" & Trim(.Labels(i).Key) & ")")
+                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Units(i).ModelName) & " (" & Trim(.Units(i).FileName) & ")")
                         Else
                             'No file associated with cylinder.
                             ListBox1.Items.Add(Format(i, "00"))
@@ -412,7 +412,7 @@ Partial Public Class MainForm
                     Next
 
                     'Read the omitted cylinder data
-                    ReportHelpers.Scale = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
+                    ReportHelpers.SpecifiedFlow = ReportHelpers.ParseFloatOrZero(reader.ReadLine)
 
                     'load the calculated output results and input to the grid
                     With Grid1
@@ -439,7 +439,7 @@ Partial Public Class MainForm
 
 
         Catch ex As Exception
-            text = "An error occured opening file " & ReportHelpers.OutputDirectory & vbCrLf
+            text = "An error occured opening file " & ReportHelpers.ProjectPath & vbCrLf
             text = text & "The error is: " & ex.Message & vbCrLf
             text = text & "Resetting the program to default state."
             MsgBox(text, , "eRCM Point Report")
@@ -465,8 +465,8 @@ Partial Public Class MainForm
         'Display the Project information and file names.
         LoadViewerFiles()
 
-        ReportHelpers.IsPrinting = False
-        ReportHelpers.IsLoaded = False
+        ReportHelpers.DataChanged = False
+        ReportHelpers.LoadingFile = False
 
     End Sub
 
@@ -480,7 +480,7 @@ Partial Public Class MainForm
         Dim messageDialog As New ACIMsgBox
         Dim idChars(23) As Char
 
-        ReportHelpers.IsLoaded = True
+        ReportHelpers.LoadingFile = True
 
         Try
             ' Create an instance of StreamReader to read from a file.
@@ -507,9 +507,9 @@ Partial Public Class MainForm
 
                     '    'Empty the ListBox that displays the file names.
                     ListBox1.Items.Clear()
-                    .Margin = reader.ReadSingle
-                    .Padding = reader.ReadSingle
-                    .Spacing = reader.ReadSingle
+                    .AtmPressure = reader.ReadSingle
+                    .BasePressure = reader.ReadSingle
+                    .BaseTemperature = reader.ReadSingle
 
                     'Read the file name and display the throws numbers belonging to each file.
 
@@ -521,7 +521,7 @@ Partial Public Class MainForm
                             If Not File.Exists(text) Then
                                 'Add code to strip off last word following underline "_" in file and add PR to determine if the
                                 'file is in PR1.5 format. Append the software version PR to "..\Project File Names\" to create file path
-                                text = ReportHelpers.GetPathPart(ReportHelpers.OutputDirectory, True) & ReportHelpers.GetPathPart(text, False)
+                                text = ReportHelpers.GetPathPart(ReportHelpers.ProjectPath, True) & ReportHelpers.GetPathPart(text, False)
 
                                 ' Same fallback as the text loader. A missing file blanks the
                                 ' label and shows the path that was tried.
@@ -529,28 +529,28 @@ Partial Public Class MainForm
 
                                     'No file found with same name as project or in the .PR1.5\Project File Names
                                     'directory. Add file with a comment that it cannot be opened and force a save.
-                                    .Labels(i).Key = ""
+                                    .Units(i).FileName = ""
                                     messageDialog.Display(ReportHelpers.Resources.GetString("sFileFindError") & vbCrLf & vbCrLf & text, 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
                                 Else
                                     'Appended the software version, file found and loading.
-                                    .Labels(i).Key = text
+                                    .Units(i).FileName = text
                                 End If
                             Else
                                 'File found and loading.
-                                .Labels(i).Key = text
+                                .Units(i).FileName = text
                             End If
                         End If
 
                         'Read the comment.
 
                         text = reader.ReadString
-                        .Labels(i).Value = Trim(text)
+                        .Units(i).ModelName = Trim(text)
 
 
-                        If Trim(.Labels(i).Key) <> "" Then
+                        If Trim(.Units(i).FileName) <> "" Then
 
                             'Display the Throw number, comment and file name.
-                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Labels(i).Value) & " (" & Trim(.Labels(i).Key) & ")")
+                            ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Units(i).ModelName) & " (" & Trim(.Units(i).FileName) & ")")
                         Else
                             'No file associated with throw
                             ListBox1.Items.Add(Format(i, "00"))
@@ -558,7 +558,7 @@ Partial Public Class MainForm
                     Next
 
                     'Read the omitted throw data
-                    ReportHelpers.Scale = reader.ReadSingle
+                    ReportHelpers.SpecifiedFlow = reader.ReadSingle
 
                     'load the calculated output results and input to the grid
                     With Grid1
@@ -581,41 +581,41 @@ Partial Public Class MainForm
                     End With
 
                     'read the unit data
-                    .Title = reader.ReadString
-                    .Header = reader.ReadString
-                    .Footer = reader.ReadString
-                    .Prefix = reader.ReadString
-                    .Suffix = reader.ReadString
-                    .Caption = reader.ReadString
+                    .PressureUnit = reader.ReadString
+                    .TemperatureUnit = reader.ReadString
+                    .FlowUnit = reader.ReadString
+                    .PowerUnit = reader.ReadString
+                    .FuelRateUnit = reader.ReadString
+                    .AbsPressureUnit = reader.ReadString
 
                     'read the program configuration data
-                    ReportHelpers.SelectedIndex = reader.ReadInt32
+                    ReportHelpers.CalculationMethod = reader.ReadInt32
 
                     'update headers
-                    Grid1.Columns(1).HeaderText = "Ps (" & ReportHelpers.Layout.Title & ")"
-                    Grid1.Columns(2).HeaderText = "Pd (" & ReportHelpers.Layout.Title & ")"
-                    Grid1.Columns(3).HeaderText = "Ts1 (" & ReportHelpers.Layout.Header & ")"
-                    Grid1.Columns(4).HeaderText = "Ts2 (" & ReportHelpers.Layout.Header & ")"
-                    Grid1.Columns(5).HeaderText = "Ts3 (" & ReportHelpers.Layout.Header & ")"
-                    Grid1.Columns(6).HeaderText = "Ts4 (" & ReportHelpers.Layout.Header & ")"
-                    Grid1.Columns(7).HeaderText = "Ts5 (" & ReportHelpers.Layout.Header & ")"
-                    Grid1.Columns(8).HeaderText = "Ts6 (" & ReportHelpers.Layout.Header & ")"
+                    Grid1.Columns(1).HeaderText = "Ps (" & ReportHelpers.Layout.PressureUnit & ")"
+                    Grid1.Columns(2).HeaderText = "Pd (" & ReportHelpers.Layout.PressureUnit & ")"
+                    Grid1.Columns(3).HeaderText = "Ts1 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+                    Grid1.Columns(4).HeaderText = "Ts2 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+                    Grid1.Columns(5).HeaderText = "Ts3 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+                    Grid1.Columns(6).HeaderText = "Ts4 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+                    Grid1.Columns(7).HeaderText = "Ts5 (" & ReportHelpers.Layout.TemperatureUnit & ")"
+                    Grid1.Columns(8).HeaderText = "Ts6 (" & ReportHelpers.Layout.TemperatureUnit & ")"
 
                     'set all units
                     'Populate the default unit classes.
-                    UnitConvertPressure.DisplayUnit = .Title
-                    UnitConvertFlow.DisplayUnit = .Footer
-                    UnitConvertFuelRate.DisplayUnit = .Suffix
-                    UnitConvertLoad.DisplayUnit = .Prefix
-                    UnitConvertTemperature.DisplayUnit = .Header
+                    UnitConvertPressure.DisplayUnit = .PressureUnit
+                    UnitConvertFlow.DisplayUnit = .FlowUnit
+                    UnitConvertFuelRate.DisplayUnit = .FuelRateUnit
+                    UnitConvertLoad.DisplayUnit = .PowerUnit
+                    UnitConvertTemperature.DisplayUnit = .TemperatureUnit
 
                     'Populate default unit classes on My.Forms.StationConfigForm.
-                    My.Forms.StationConfigForm.UnitConvertAtmPress.DisplayUnit = .Caption
-                    My.Forms.StationConfigForm.UnitConvertBasePress.DisplayUnit = .Caption
-                    My.Forms.StationConfigForm.UnitConvertBaseTemp.DisplayUnit = .Header
+                    My.Forms.StationConfigForm.UnitConvertAtmPress.DisplayUnit = .AbsPressureUnit
+                    My.Forms.StationConfigForm.UnitConvertBasePress.DisplayUnit = .AbsPressureUnit
+                    My.Forms.StationConfigForm.UnitConvertBaseTemp.DisplayUnit = .TemperatureUnit
 
                     'set the program options
-                    Select Case ReportHelpers.SelectedIndex
+                    Select Case ReportHelpers.CalculationMethod
 
                         Case 1
                             mnuMaxAllowedLoad.Checked = True
@@ -647,8 +647,8 @@ Partial Public Class MainForm
         'Display the Project information and file names.
         LoadViewerFiles()
 
-        ReportHelpers.IsPrinting = False
-        ReportHelpers.IsLoaded = False
+        ReportHelpers.DataChanged = False
+        ReportHelpers.LoadingFile = False
 
     End Sub
 

@@ -8,26 +8,26 @@ Partial Public Class MainForm
         mnuMaxFlow.Checked = True
         mnuMaxAllowedLoad.Checked = False
         mnuSpecFlow.Checked = False
-        ReportHelpers.SelectedIndex = 2
+        ReportHelpers.CalculationMethod = 2
     End Sub
 
     Private Sub OnSpecFlowClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSpecFlow.Click
         Dim inputBox As New ACI_Message_Box.ACIInputBox
         Dim flowText As String
         Dim msgBox As New ACI_Message_Box.ACIMsgBox
-        ' The prompt shows the unit from Layout.Footer and offers the current Scale as the
+        ' The prompt shows the unit from Layout.FlowUnit and offers the current SpecifiedFlow as the
         ' default.
-        flowText = inputBox.Display(ReportHelpers.Resources.GetString("sEnterFlow") & " (" & ReportHelpers.Layout.Footer & "):", ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sOk"), ReportHelpers.Scale)
+        flowText = inputBox.Display(ReportHelpers.Resources.GetString("sEnterFlow") & " (" & ReportHelpers.Layout.FlowUnit & "):", ReportHelpers.Resources.GetString("sMsgBoxTitle"), ReportHelpers.Resources.GetString("sOk"), ReportHelpers.SpecifiedFlow)
         ' The value must be greater than zero. Empty text or text that parses to zero is refused,
         ' and the flow basis and checks stay as they were.
         If flowText <> "" And ReportHelpers.ParseFloatOrZero(flowText) > 0 Then
-            ReportHelpers.Scale = ReportHelpers.ParseFloatOrZero(flowText)
+            ReportHelpers.SpecifiedFlow = ReportHelpers.ParseFloatOrZero(flowText)
             mnuMaxFlow.Checked = False
             mnuMaxAllowedLoad.Checked = False
             mnuSpecFlow.Checked = True
             ' Each flow menu sets its own check, clears the other two, and stores its basis index,
             ' which is saved last in the report file.
-            ReportHelpers.SelectedIndex = 10
+            ReportHelpers.CalculationMethod = 10
         Else
             msgBox.Display(ReportHelpers.Resources.GetString("sBadFlow"), 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"))
         End If
@@ -37,7 +37,7 @@ Partial Public Class MainForm
         mnuMaxFlow.Checked = False
         mnuMaxAllowedLoad.Checked = True
         mnuSpecFlow.Checked = False
-        ReportHelpers.SelectedIndex = 1
+        ReportHelpers.CalculationMethod = 1
     End Sub
 
 
@@ -48,14 +48,14 @@ Partial Public Class MainForm
 
     Private Sub OnListBoxSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mnueRCMViewer.Click
         If ListBox1.SelectedIndex > -1 Then
-            ' List entries are 0-based while Labels slots run 1 to 10.
+            ' List entries are 0-based while Units slots run 1 to 10.
             OpenUnitViewer(ListBox1.SelectedIndex + 1)
         End If
     End Sub
 
     Private Sub OpenUnitViewer(ByVal modelIndex As Integer)
         Dim fileName As String
-        fileName = ReportHelpers.Layout.Labels(modelIndex).Key
+        fileName = ReportHelpers.Layout.Units(modelIndex).FileName
         Try
             ' An existing file is opened with whatever program Windows associates with it.
             If System.IO.File.Exists(fileName) Then
@@ -69,12 +69,12 @@ Partial Public Class MainForm
                 Dim index As Integer
                 With ReportHelpers.Layout
                     For index = 1 To 10
-                        With .Labels(index)
-                            If Trim(.Key) <> "" Then
+                        With .Units(index)
+                            If Trim(.FileName) <> "" Then
                                 ' A filled slot reads like "03: value (key)", and an empty slot
                                 ' shows only "03", so the list always has ten entries in slot
                                 ' order.
-                                ListBox1.Items.Add(Format(index, "00") & ": " & Trim(.Value) & " (" & Trim(.Key) & ")")
+                                ListBox1.Items.Add(Format(index, "00") & ": " & Trim(.ModelName) & " (" & Trim(.FileName) & ")")
                             Else
                                 ListBox1.Items.Add(Format(index, "00"))
                             End If
@@ -118,18 +118,18 @@ Partial Public Class MainForm
                 Dim modelIndex As Integer
                 With ReportHelpers.Layout
 
-                    Call writer.Write(.Margin) 'BaseAtmP, atm pressure psia
-                    Call writer.Write(.Padding) 'BasePressPSIA
-                    Call writer.Write(.Spacing) 'BaseTempF
+                    Call writer.Write(.AtmPressure) 'BaseAtmP, atm pressure psia
+                    Call writer.Write(.BasePressure) 'BasePressPSIA
+                    Call writer.Write(.BaseTemperature) 'BaseTempF
 
                     'Model data
                     For modelIndex = 1 To 10
-                        Call writer.Write(.Labels(modelIndex).Key)
-                        Call writer.Write(.Labels(modelIndex).Value)
+                        Call writer.Write(.Units(modelIndex).FileName)
+                        Call writer.Write(.Units(modelIndex).ModelName)
                     Next
                 End With
                 'Conditions for all models individually
-                Call writer.Write(ReportHelpers.Scale) 'MaxFlow    
+                Call writer.Write(ReportHelpers.SpecifiedFlow) 'MaxFlow    
                 'Write DataGrid
                 Dim rowIndex, columnIndex As Integer
                 With Grid1
@@ -142,15 +142,15 @@ Partial Public Class MainForm
                     Next
                 End With
                 'Common base conditions
-                Call writer.Write(ReportHelpers.Layout.Title) 'BaseAtmPressRange
-                Call writer.Write(ReportHelpers.Layout.Header) 'BaseTempRange                 'eRCM 2
-                Call writer.Write(ReportHelpers.Layout.Footer) 'FlowRange
-                Call writer.Write(ReportHelpers.Layout.Prefix) 'PressRange
-                Call writer.Write(ReportHelpers.Layout.Suffix) 'TemperatureRange
-                Call writer.Write(ReportHelpers.Layout.Caption) 'BasePressureRange
+                Call writer.Write(ReportHelpers.Layout.PressureUnit) 'BaseAtmPressRange
+                Call writer.Write(ReportHelpers.Layout.TemperatureUnit) 'BaseTempRange                 'eRCM 2
+                Call writer.Write(ReportHelpers.Layout.FlowUnit) 'FlowRange
+                Call writer.Write(ReportHelpers.Layout.PowerUnit) 'PressRange
+                Call writer.Write(ReportHelpers.Layout.FuelRateUnit) 'TemperatureRange
+                Call writer.Write(ReportHelpers.Layout.AbsPressureUnit) 'BasePressureRange
 
                 ' The flow basis index set by the Flow menu items is the last field in the file.
-                Call writer.Write(ReportHelpers.SelectedIndex) 'Maxflow
+                Call writer.Write(ReportHelpers.CalculationMethod) 'Maxflow
             End Using
         Catch ex As Exception
             Dim message As String
@@ -162,7 +162,7 @@ Partial Public Class MainForm
             Exit Sub
         End Try
 
-        ReportHelpers.IsPrinting = False
+        ReportHelpers.DataChanged = False
     End Sub
 
     Private Sub OnSaveReportClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSave.Click
@@ -170,16 +170,16 @@ Partial Public Class MainForm
         Grid1.EndEdit()
         ' A path ending in .epf is cleared so that Save asks for a new .epf2 name instead of
         ' writing this layout over it.
-        If LCase(System.IO.Path.GetExtension(ReportHelpers.OutputDirectory)) = ".epf" Then
-            ReportHelpers.OutputDirectory = ""
+        If LCase(System.IO.Path.GetExtension(ReportHelpers.ProjectPath)) = ".epf" Then
+            ReportHelpers.ProjectPath = ""
         End If
-        If Trim(ReportHelpers.OutputDirectory) = "" Then
+        If Trim(ReportHelpers.ProjectPath) = "" Then
             SaveFileDialog1.Filter = "eRCM Points Report File (*.epf2)|*.epf2"
             SaveFileDialog1.FileName = ""
             If SaveFileDialog1.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
-                ReportHelpers.OutputDirectory = SaveFileDialog1.FileName
+                ReportHelpers.ProjectPath = SaveFileDialog1.FileName
                 Me.Text = _baseTitle & " File: " & ReportHelpers.ShortenPath(SaveFileDialog1.FileName, 50)
-                Call WriteReportFile(ReportHelpers.OutputDirectory)
+                Call WriteReportFile(ReportHelpers.ProjectPath)
 
                 Call AddRecentFile(SaveFileDialog1.FileName)
 
@@ -187,7 +187,7 @@ Partial Public Class MainForm
                 Call AddRecentPlace(folder)
             End If
         Else
-            Call WriteReportFile(ReportHelpers.OutputDirectory)
+            Call WriteReportFile(ReportHelpers.ProjectPath)
         End If
     End Sub
 
@@ -204,9 +204,9 @@ Partial Public Class MainForm
         ' user cancels.
         _currentFileName = ""
         If SaveFileDialog1.ShowDialog <> Windows.Forms.DialogResult.Cancel Then
-            ReportHelpers.OutputDirectory = SaveFileDialog1.FileName
+            ReportHelpers.ProjectPath = SaveFileDialog1.FileName
             Me.Text = _baseTitle & " File: " & ReportHelpers.ShortenPath(SaveFileDialog1.FileName, 50)
-            Call WriteReportFile(ReportHelpers.OutputDirectory)
+            Call WriteReportFile(ReportHelpers.ProjectPath)
 
             Call AddRecentFile(SaveFileDialog1.FileName)
 
@@ -238,17 +238,17 @@ Partial Public Class MainForm
             For modelIndex = 1 To 10
                 baseWarning = ""
                 atmWarning = ""
-                With .Labels(modelIndex)
+                With .Units(modelIndex)
                     ' Empty slots and paths that do not exist are skipped without a message.
-                    If .Key <> "" And System.IO.File.Exists(.Key) = True Then
+                    If .FileName <> "" And System.IO.File.Exists(.FileName) = True Then
 
                         ' Each slot's control is reset before loading so a failed load does not go
                         ' on with the previous model.
                         ReportHelpers.Controls(modelIndex).Reset()
-                        ReportHelpers.Controls(modelIndex).ACI_LoadData(.Key)
+                        ReportHelpers.Controls(modelIndex).ACI_LoadData(.FileName)
                         If ReportHelpers.Controls(modelIndex).SuccessfulFileLoad = False Then
                             Dim invalidFileBox As New ACI_Message_Box.ACIMsgBox
-                            Call invalidFileBox.Display(ReportHelpers.Resources.GetString("sInvalidViewerFile") & vbCrLf & vbCrLf & .Key, 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"))
+                            Call invalidFileBox.Display(ReportHelpers.Resources.GetString("sInvalidViewerFile") & vbCrLf & vbCrLf & .FileName, 0, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"))
                         Else
                             ReportHelpers.Controls(modelIndex).ACI_SetNumGas(1)
                             ReportHelpers.Controls(modelIndex).ACI_SetupUnit()
@@ -262,29 +262,29 @@ Partial Public Class MainForm
                             Next
 
                             'Check the Model baseconditions and give user warning if they differ
-                            If Math.Abs(ReportHelpers.Layout.Padding - ReportHelpers.Controls(modelIndex).ACI_FrameBasePressAbsForFlow) > 0.25 Then
+                            If Math.Abs(ReportHelpers.Layout.BasePressure - ReportHelpers.Controls(modelIndex).ACI_FrameBasePressAbsForFlow) > 0.25 Then
 
-                                viewerValue = UnitConvertFlow.Convert(ReportHelpers.Controls(modelIndex).ACI_FrameBasePressAbsForFlow, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.Caption)
-                                commonValue = UnitConvertFlow.Convert(ReportHelpers.Layout.Padding, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.Caption)
+                                viewerValue = UnitConvertFlow.Convert(ReportHelpers.Controls(modelIndex).ACI_FrameBasePressAbsForFlow, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.AbsPressureUnit)
+                                commonValue = UnitConvertFlow.Convert(ReportHelpers.Layout.BasePressure, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.AbsPressureUnit)
 
                                 baseWarning = baseWarning & "WARNING: Viewer file Pressure base condition does NOT match the Pressure base condition set in this program. "
                                 baseWarning = baseWarning & "This program uses the Common base conditions in the 'Configure Station' window for all models. "
 
-                                baseWarning = baseWarning & "Viewer file Base Pressure: " & Format$(viewerValue, "#####0.00") & " " & ReportHelpers.Layout.Caption & ", Common Base Pressure: " & Format$(commonValue, "#####0.00") & " " & ReportHelpers.Layout.Caption & vbCrLf
-                                baseWarning = baseWarning & "File:" & vbCrLf & .Key & vbCrLf & vbCrLf
+                                baseWarning = baseWarning & "Viewer file Base Pressure: " & Format$(viewerValue, "#####0.00") & " " & ReportHelpers.Layout.AbsPressureUnit & ", Common Base Pressure: " & Format$(commonValue, "#####0.00") & " " & ReportHelpers.Layout.AbsPressureUnit & vbCrLf
+                                baseWarning = baseWarning & "File:" & vbCrLf & .FileName & vbCrLf & vbCrLf
 
                             End If
 
                             'Check the Model baseconditions and give user warning if they differ
-                            If Math.Abs(ReportHelpers.Layout.Spacing - (ReportHelpers.Controls(modelIndex).ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
+                            If Math.Abs(ReportHelpers.Layout.BaseTemperature - (ReportHelpers.Controls(modelIndex).ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
 
-                                viewerValue = UnitConvertFlow.Convert(ReportHelpers.Controls(modelIndex).ACI_FrameBaseTempRForFlow - 459.67, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                                commonValue = UnitConvertFlow.Convert(ReportHelpers.Layout.Spacing, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                                viewerValue = UnitConvertFlow.Convert(ReportHelpers.Controls(modelIndex).ACI_FrameBaseTempRForFlow - 459.67, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                                commonValue = UnitConvertFlow.Convert(ReportHelpers.Layout.BaseTemperature, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
 
                                 baseWarning = baseWarning & "WARNING: Viewer file Temperature base condition does NOT match the Temperature base condition set in this program. "
                                 baseWarning = baseWarning & "This program uses the Common base conditions in the 'Configure Station' window for all models. "
-                                baseWarning = baseWarning & "Viewer file Base Temperature: " & Format$(viewerValue, "####0.00") & " " & ReportHelpers.Layout.Header & ", Common Base Temperature: " & Format$(commonValue, "####0.00") & " " & ReportHelpers.Layout.Header & vbCrLf
-                                baseWarning = baseWarning & "File:" & vbCrLf & .Key & vbCrLf & vbCrLf
+                                baseWarning = baseWarning & "Viewer file Base Temperature: " & Format$(viewerValue, "####0.00") & " " & ReportHelpers.Layout.TemperatureUnit & ", Common Base Temperature: " & Format$(commonValue, "####0.00") & " " & ReportHelpers.Layout.TemperatureUnit & vbCrLf
+                                baseWarning = baseWarning & "File:" & vbCrLf & .FileName & vbCrLf & vbCrLf
 
                             End If
 
@@ -300,27 +300,27 @@ Partial Public Class MainForm
                             End If
 
                             'Check the Model baseconditions and give user warning if they differ
-                            If Math.Abs(ReportHelpers.Layout.Margin - ReportHelpers.Controls(modelIndex).AtmPress) > 0.25 Then
+                            If Math.Abs(ReportHelpers.Layout.AtmPressure - ReportHelpers.Controls(modelIndex).AtmPress) > 0.25 Then
 
-                                viewerValue = UnitConvertFlow.Convert(ReportHelpers.Controls(modelIndex).AtmPress, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.Caption)
-                                commonValue = UnitConvertFlow.Convert(ReportHelpers.Layout.Margin, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.Caption)
+                                viewerValue = UnitConvertFlow.Convert(ReportHelpers.Controls(modelIndex).AtmPress, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.AbsPressureUnit)
+                                commonValue = UnitConvertFlow.Convert(ReportHelpers.Layout.AtmPressure, UnitConversion.UnitTypeEnum.TypePressure, "psia", ReportHelpers.Layout.AbsPressureUnit)
 
                                 atmWarning = atmWarning & "WARNING: Viewer file Atmospheric Pressure does NOT match the Atmospheric Pressure set in this program. "
                                 atmWarning = atmWarning & "Although not required, it is recommended that all units use the same Atmospheric Pressure. "
 
-                                atmWarning = atmWarning & "Viewer file Atmospheric Pressure: " & Format$(viewerValue, "####0.00") & " " & ReportHelpers.Layout.Caption & ", Common Atmospheric Pressure: " & Format$(commonValue, "####0.00") & " " & ReportHelpers.Layout.Caption & vbCrLf
-                                atmWarning = atmWarning & "File:" & vbCrLf & .Key & vbCrLf & vbCrLf
+                                atmWarning = atmWarning & "Viewer file Atmospheric Pressure: " & Format$(viewerValue, "####0.00") & " " & ReportHelpers.Layout.AbsPressureUnit & ", Common Atmospheric Pressure: " & Format$(commonValue, "####0.00") & " " & ReportHelpers.Layout.AbsPressureUnit & vbCrLf
+                                atmWarning = atmWarning & "File:" & vbCrLf & .FileName & vbCrLf & vbCrLf
                                 atmWarning = atmWarning & "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
 
                                 Dim atmBox As New ACI_Message_Box.ACIMsgBox
                                 If atmBox.Display(atmWarning, vbYesNo, "eRCM Unit Staging", "Yes", "No") = vbYes Then
-                                    ReportHelpers.Controls(modelIndex).ACI_SetStationATMPressure(ReportHelpers.Layout.Margin)
+                                    ReportHelpers.Controls(modelIndex).ACI_SetStationATMPressure(ReportHelpers.Layout.AtmPressure)
                                 End If
                             End If
 
                             ' The common base conditions are applied only after the comparisons
                             ' above, so the warnings report the file's own values.
-                            ReportHelpers.Controls(modelIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.Padding, ReportHelpers.Layout.Spacing + 459.67)
+                            ReportHelpers.Controls(modelIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.BasePressure, ReportHelpers.Layout.BaseTemperature + 459.67)
                             'set unit convert Base Conditions from first model set first model
                             If modelIndex = 1 Then
                                 UnitConvertFlow.BasePressurePSIA = ReportHelpers.Controls(1).ACI_FrameBasePressAbsForFlow

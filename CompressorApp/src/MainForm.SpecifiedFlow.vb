@@ -2,7 +2,7 @@ Partial Public Class MainForm
     Inherits Form
 
     ''' <summary>
-    ''' Scans speeds downward for a load step whose flow meets Scale. It then fills InfoArray rows
+    ''' Scans speeds downward for a load step whose flow meets SpecifiedFlow. It then fills Results rows
     ''' 1-49 for this unit and point from a single-point calculation at that speed and step. If no
     ''' step matches, the point is handed to CalculateUnitPerformance.
     ''' </summary>
@@ -21,18 +21,18 @@ Partial Public Class MainForm
 
         ' Tds5 holds the discharge pressure. SpeedArray holds the suction temperatures of stages 1
         ' to 6, and index 0 is unused.
-        Ps1 = ReportHelpers.Points(PointIndex).X
-        Tds5 = ReportHelpers.Points(PointIndex).Y
+        Ps1 = ReportHelpers.Points(PointIndex).SuctionPressure
+        Tds5 = ReportHelpers.Points(PointIndex).DischargePressure
         For K = 1 To 6
-            SpeedArray(K) = ReportHelpers.Points(PointIndex).Values(K)
+            SpeedArray(K) = ReportHelpers.Points(PointIndex).SuctionTemperature(K)
         Next
-        ' Flow must lie within 0.2% of Scale. For a Scale of 5 the tolerance is 0.01.
-        Dim Tolerance As Single = 0.002 * ReportHelpers.Scale
+        ' Flow must lie within 0.2% of SpecifiedFlow. For a SpecifiedFlow of 5 the tolerance is 0.01.
+        Dim Tolerance As Single = 0.002 * ReportHelpers.SpecifiedFlow
         With Grid1
 
 
             ' Ambient temperature is passed in Rankine (°F + 459.67).
-            ReportHelpers.Controls(UnitIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.Padding, ReportHelpers.Layout.Spacing + 459.67)
+            ReportHelpers.Controls(UnitIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.BasePressure, ReportHelpers.Layout.BaseTemperature + 459.67)
 
             ' Speed falls in steps of 2 from RangeInfo(1, 6) to RangeInfo(1, 5). If the start is
             ' below the end, the body never runs and the fallback is used.
@@ -56,10 +56,10 @@ Partial Public Class MainForm
 
                 For J = 1 To ReportHelpers.Controls(UnitIndex).NumberOfLoadSteps
                     If ReportHelpers.Controls(UnitIndex).ACI_OneVLineYErrors(J) = 0 And ReportHelpers.Controls(UnitIndex).ACI_LoadStepActive(J) Then
-                        ' A step can match only when SelectedIndex is 10. In any other mode
+                        ' A step can match only when CalculationMethod is 10. In any other mode
                         ' nothing matches and the fallback below always runs. Within one speed,
                         ' the first qualifying step in step order is taken.
-                        If Math.Abs(ReportHelpers.Scale - ReportHelpers.Controls(UnitIndex).ACI_OneVLineYFlow(J)) < Tolerance AndAlso ReportHelpers.SelectedIndex = 10 Then
+                        If Math.Abs(ReportHelpers.SpecifiedFlow - ReportHelpers.Controls(UnitIndex).ACI_OneVLineYFlow(J)) < Tolerance AndAlso ReportHelpers.CalculationMethod = 10 Then
                             MinBHP = ReportHelpers.Controls(UnitIndex).ACI_OneVLineYFlow(J)
                             MinBHPLoadStep = J
                             MaxBHPSpeed = Speed
@@ -71,15 +71,15 @@ Partial Public Class MainForm
                     End If
                 Next J
             Next Speed
-            ' If MinBHP still holds the 999999 marker, no step matched. InfoArray(49) gets -1 to
-            ' flag that. CalculateUnitPerformance then runs with SelectedIndex set to 2, and the
+            ' If MinBHP still holds the 999999 marker, no step matched. Results(49) gets -1 to
+            ' flag that. CalculateUnitPerformance then runs with CalculationMethod set to 2, and the
             ' caller's value is put back afterwards.
             If MinBHP = 999999 Then
-                ReportHelpers.Points(PointIndex).Cells(49, UnitIndex) = -1
-                K = ReportHelpers.SelectedIndex
-                ReportHelpers.SelectedIndex = 2
+                ReportHelpers.Points(PointIndex).Results(49, UnitIndex) = -1
+                K = ReportHelpers.CalculationMethod
+                ReportHelpers.CalculationMethod = 2
                 CalculateUnitPerformance(UnitIndex, PointIndex)
-                ReportHelpers.SelectedIndex = K
+                ReportHelpers.CalculationMethod = K
             Else
 
                 ' After the scan the unit is left at the last speed tried. The chosen speed and
@@ -92,7 +92,7 @@ Partial Public Class MainForm
                 For K = 2 To ReportHelpers.Controls(UnitIndex).NumberOfStages
                     ReportHelpers.Controls(UnitIndex).ACI_ChangeSuctTempF(SpeedArray(K), K, False)
                 Next K
-                ' Clearing the count here means InfoArray(49) at the end holds only errors from
+                ' Clearing the count here means Results(49) at the end holds only errors from
                 ' this single-point calculation.
                 ReportHelpers.Controls(UnitIndex).ACI_SetErrorsFound(0) 'this was needed because of the next line.
                 ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepPressures(MinBHPLoadStep)
@@ -100,18 +100,18 @@ Partial Public Class MainForm
 
                 ' Power is rounded to 0.1 HP before conversion, so 1234.56 becomes 1234.6. The
                 ' flow on the next line is rounded to 0.01 MMscfd.
-                ReportHelpers.Points(PointIndex).Cells(1, UnitIndex) = UnitConvertLoad.Convert(Int(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitBHP * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                ReportHelpers.Points(PointIndex).Cells(2, UnitIndex) = UnitConvertFlow.Convert(Int(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitFlow * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypeFlowRate, "MMscfd", ReportHelpers.Layout.Footer)
+                ReportHelpers.Points(PointIndex).Results(1, UnitIndex) = UnitConvertLoad.Convert(Int(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitBHP * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                ReportHelpers.Points(PointIndex).Results(2, UnitIndex) = UnitConvertFlow.Convert(Int(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitFlow * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypeFlowRate, "MMscfd", ReportHelpers.Layout.FlowUnit)
                 ' The ratio uses unrounded converted values and is rounded to two decimals. For
                 ' example, 1200 HP over 10 MMscfd gives 120.
-                ReportHelpers.Points(PointIndex).Cells(3, UnitIndex) = Int(UnitConvertLoad.Convert(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitBHP, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix) / UnitConvertLoad.Convert(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitFlow, UnitConversion.UnitTypeEnum.TypeFlowRate, "MMscfd", ReportHelpers.Layout.Footer) * 100 + 0.5) / 100
+                ReportHelpers.Points(PointIndex).Results(3, UnitIndex) = Int(UnitConvertLoad.Convert(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitBHP, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit) / UnitConvertLoad.Convert(ReportHelpers.Controls(UnitIndex).ACI_SinglePointUnitFlow, UnitConversion.UnitTypeEnum.TypeFlowRate, "MMscfd", ReportHelpers.Layout.FlowUnit) * 100 + 0.5) / 100
 
                 ' The returned array replaces the declared one. Element 0 is a unit value and each
                 ' stage then uses two elements, so six stages need indices 0 through 12.
                 SkipUnloaderRow2 = GetStageResults(UnitIndex)
-                ReportHelpers.Points(PointIndex).Cells(4, UnitIndex) = SkipUnloaderRow2(0)
-                ReportHelpers.Points(PointIndex).Cells(5, UnitIndex) = UnitConvertFuelRate.Convert(ReportHelpers.Controls(UnitIndex).EngineDataFuelRate, UnitConversion.UnitTypeEnum.TypeFlowRate, "MSCF/HR", ReportHelpers.Layout.Suffix)
-                ReportHelpers.Points(PointIndex).Cells(6, UnitIndex) = ReportHelpers.Controls(UnitIndex).ACI_CurrentRPM
+                ReportHelpers.Points(PointIndex).Results(4, UnitIndex) = SkipUnloaderRow2(0)
+                ReportHelpers.Points(PointIndex).Results(5, UnitIndex) = UnitConvertFuelRate.Convert(ReportHelpers.Controls(UnitIndex).EngineDataFuelRate, UnitConversion.UnitTypeEnum.TypeFlowRate, "MSCF/HR", ReportHelpers.Layout.FuelRateUnit)
+                ReportHelpers.Points(PointIndex).Results(6, UnitIndex) = ReportHelpers.Controls(UnitIndex).ACI_CurrentRPM
 
                 ' The step number is parsed from the start of the name. For example, "12: ..." is
                 ' cut to "12:", the colon is dropped and 12 is stored. CSng throws if the trimmed
@@ -120,93 +120,93 @@ Partial Public Class MainForm
                 LoadStepStr = Strings.Left(LoadStepStr, 3)
                 LoadStepStr = LoadStepStr.Trim
                 If Strings.Right(LoadStepStr, 1) = ":" Then LoadStepStr = Strings.Left(LoadStepStr, LoadStepStr.Length - 1)
-                ReportHelpers.Points(PointIndex).Cells(7, UnitIndex) = CSng(LoadStepStr)
+                ReportHelpers.Points(PointIndex).Results(7, UnitIndex) = CSng(LoadStepStr)
 
                 With ReportHelpers.Controls(UnitIndex)
                     ' Subtracting AtmPress turns the stored pressure into gauge, which is rounded
                     ' to 0.01 before conversion from psiG.
-                    ReportHelpers.Points(PointIndex).Cells(8, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(1, 127) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.Title)
-                    ReportHelpers.Points(PointIndex).Cells(9, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(.NumberOfStages, 128) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.Title)
+                    ReportHelpers.Points(PointIndex).Results(8, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(1, 127) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.PressureUnit)
+                    ReportHelpers.Points(PointIndex).Results(9, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(.NumberOfStages, 128) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.PressureUnit)
 
-                    ReportHelpers.Points(PointIndex).Cells(10, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(11, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(12, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(13, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(14, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(15, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(16, UnitIndex) = UnitConvertLoad.Convert(.ACI_FrameRatedBHP, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                    ReportHelpers.Points(PointIndex).Cells(17, UnitIndex) = .RatedSpeed
+                    ReportHelpers.Points(PointIndex).Results(10, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(11, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(12, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(13, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(14, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(15, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(16, UnitIndex) = UnitConvertLoad.Convert(.ACI_FrameRatedBHP, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                    ReportHelpers.Points(PointIndex).Results(17, UnitIndex) = .RatedSpeed
 
-                    ReportHelpers.Points(PointIndex).Cells(18, UnitIndex) = UnitConvertLoad.Convert(Int(.ACI_FrameMaxAllowedBHP + 0.5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
+                    ReportHelpers.Points(PointIndex).Results(18, UnitIndex) = UnitConvertLoad.Convert(Int(.ACI_FrameMaxAllowedBHP + 0.5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
                     ' The value is scaled by 100 and truncated, not rounded, to one decimal, so
                     ' 0.85437 becomes 85.4.
-                    ReportHelpers.Points(PointIndex).Cells(19, UnitIndex) = Int(.RangeInfo(1, 8) * 1000) / 10
-                    ReportHelpers.Points(PointIndex).Cells(20, UnitIndex) = .RangeInfo(1, 6)
-                    ReportHelpers.Points(PointIndex).Cells(21, UnitIndex) = (Int(.StageInfo(1, 8) * 1000 + 0.5) / 1000)
-                    ReportHelpers.Points(PointIndex).Cells(22, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(1), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                    ReportHelpers.Points(PointIndex).Cells(23, UnitIndex) = SkipUnloaderRow2(2)
+                    ReportHelpers.Points(PointIndex).Results(19, UnitIndex) = Int(.RangeInfo(1, 8) * 1000) / 10
+                    ReportHelpers.Points(PointIndex).Results(20, UnitIndex) = .RangeInfo(1, 6)
+                    ReportHelpers.Points(PointIndex).Results(21, UnitIndex) = (Int(.StageInfo(1, 8) * 1000 + 0.5) / 1000)
+                    ReportHelpers.Points(PointIndex).Results(22, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(1), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                    ReportHelpers.Points(PointIndex).Results(23, UnitIndex) = SkipUnloaderRow2(2)
                     ' StageInfo column 23 is in Rankine. Subtracting 459.67 gives °F, rounded to
                     ' 0.1.
-                    ReportHelpers.Points(PointIndex).Cells(24, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                    ReportHelpers.Points(PointIndex).Results(24, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
 
                     ' Each stage fills four slots: 21-24 for stage 1, up to 41-44 for stage 6.
                     ' Slots for stages beyond NumberOfStages get -2000000000 instead of a value.
                     If .NumberOfStages > 1 Then
-                        ReportHelpers.Points(PointIndex).Cells(25, UnitIndex) = (Int(.StageInfo(2, 8) * 1000 + 0.5) / 1000)
-                        ReportHelpers.Points(PointIndex).Cells(26, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(3), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                        ReportHelpers.Points(PointIndex).Cells(27, UnitIndex) = SkipUnloaderRow2(4)
-                        ReportHelpers.Points(PointIndex).Cells(28, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                        ReportHelpers.Points(PointIndex).Results(25, UnitIndex) = (Int(.StageInfo(2, 8) * 1000 + 0.5) / 1000)
+                        ReportHelpers.Points(PointIndex).Results(26, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(3), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                        ReportHelpers.Points(PointIndex).Results(27, UnitIndex) = SkipUnloaderRow2(4)
+                        ReportHelpers.Points(PointIndex).Results(28, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                         If .NumberOfStages > 2 Then
-                            ReportHelpers.Points(PointIndex).Cells(29, UnitIndex) = (Int(.StageInfo(3, 8) * 1000 + 0.5) / 1000)
-                            ReportHelpers.Points(PointIndex).Cells(30, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                            ReportHelpers.Points(PointIndex).Cells(31, UnitIndex) = SkipUnloaderRow2(6)
-                            ReportHelpers.Points(PointIndex).Cells(32, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                            ReportHelpers.Points(PointIndex).Results(29, UnitIndex) = (Int(.StageInfo(3, 8) * 1000 + 0.5) / 1000)
+                            ReportHelpers.Points(PointIndex).Results(30, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                            ReportHelpers.Points(PointIndex).Results(31, UnitIndex) = SkipUnloaderRow2(6)
+                            ReportHelpers.Points(PointIndex).Results(32, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                             If .NumberOfStages > 3 Then
-                                ReportHelpers.Points(PointIndex).Cells(33, UnitIndex) = (Int(.StageInfo(4, 8) * 1000 + 0.5) / 1000)
-                                ReportHelpers.Points(PointIndex).Cells(34, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(7), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                                ReportHelpers.Points(PointIndex).Cells(35, UnitIndex) = SkipUnloaderRow2(8)
-                                ReportHelpers.Points(PointIndex).Cells(36, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                                ReportHelpers.Points(PointIndex).Results(33, UnitIndex) = (Int(.StageInfo(4, 8) * 1000 + 0.5) / 1000)
+                                ReportHelpers.Points(PointIndex).Results(34, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(7), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                ReportHelpers.Points(PointIndex).Results(35, UnitIndex) = SkipUnloaderRow2(8)
+                                ReportHelpers.Points(PointIndex).Results(36, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                 If .NumberOfStages > 4 Then
-                                    ReportHelpers.Points(PointIndex).Cells(37, UnitIndex) = (Int(.StageInfo(5, 8) * 1000 + 0.5) / 1000)
-                                    ReportHelpers.Points(PointIndex).Cells(38, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(9), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                                    ReportHelpers.Points(PointIndex).Cells(39, UnitIndex) = SkipUnloaderRow2(10)
-                                    ReportHelpers.Points(PointIndex).Cells(40, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                                    ReportHelpers.Points(PointIndex).Results(37, UnitIndex) = (Int(.StageInfo(5, 8) * 1000 + 0.5) / 1000)
+                                    ReportHelpers.Points(PointIndex).Results(38, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(9), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                    ReportHelpers.Points(PointIndex).Results(39, UnitIndex) = SkipUnloaderRow2(10)
+                                    ReportHelpers.Points(PointIndex).Results(40, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                     If .NumberOfStages > 5 Then
-                                        ReportHelpers.Points(PointIndex).Cells(41, UnitIndex) = (Int(.StageInfo(6, 8) * 1000 + 0.5) / 1000)
-                                        ReportHelpers.Points(PointIndex).Cells(42, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(11), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.Prefix)
-                                        ReportHelpers.Points(PointIndex).Cells(43, UnitIndex) = SkipUnloaderRow2(12)
-                                        ReportHelpers.Points(PointIndex).Cells(44, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
+                                        ReportHelpers.Points(PointIndex).Results(41, UnitIndex) = (Int(.StageInfo(6, 8) * 1000 + 0.5) / 1000)
+                                        ReportHelpers.Points(PointIndex).Results(42, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(11), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                        ReportHelpers.Points(PointIndex).Results(43, UnitIndex) = SkipUnloaderRow2(12)
+                                        ReportHelpers.Points(PointIndex).Results(44, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                     Else
                                         For K = 41 To 44
-                                            ReportHelpers.Points(PointIndex).Cells(K, UnitIndex) = -2000000000
+                                            ReportHelpers.Points(PointIndex).Results(K, UnitIndex) = -2000000000
                                         Next K
                                     End If
                                 Else
                                     For K = 37 To 44
-                                        ReportHelpers.Points(PointIndex).Cells(K, UnitIndex) = -2000000000
+                                        ReportHelpers.Points(PointIndex).Results(K, UnitIndex) = -2000000000
                                     Next K
                                 End If
                             Else
                                 For K = 33 To 44
-                                    ReportHelpers.Points(PointIndex).Cells(K, UnitIndex) = -2000000000
+                                    ReportHelpers.Points(PointIndex).Results(K, UnitIndex) = -2000000000
                                 Next K
                             End If
                         Else
                             For K = 29 To 44
-                                ReportHelpers.Points(PointIndex).Cells(K, UnitIndex) = -2000000000
+                                ReportHelpers.Points(PointIndex).Results(K, UnitIndex) = -2000000000
                             Next K
                         End If
                     Else
                         For K = 25 To 44
-                            ReportHelpers.Points(PointIndex).Cells(K, UnitIndex) = -2000000000
+                            ReportHelpers.Points(PointIndex).Results(K, UnitIndex) = -2000000000
                         Next K
                     End If
 
-                    ReportHelpers.Points(PointIndex).Cells(45, UnitIndex) = UnitConvertTemperature.Convert(GetMaxCylinderTemperature(UnitIndex), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.Header)
-                    ReportHelpers.Points(PointIndex).Cells(46, UnitIndex) = GetMinThrowLimit(UnitIndex)
-                    ReportHelpers.Points(PointIndex).Cells(47, UnitIndex) = GetMaxThrowRatio(UnitIndex)
-                    ReportHelpers.Points(PointIndex).Cells(48, UnitIndex) = GetMaxThrowRatioAlternate(UnitIndex)
-                    ReportHelpers.Points(PointIndex).Cells(49, UnitIndex) = .ACI_ErrorsFound
+                    ReportHelpers.Points(PointIndex).Results(45, UnitIndex) = UnitConvertTemperature.Convert(GetMaxCylinderTemperature(UnitIndex), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(46, UnitIndex) = GetMinThrowLimit(UnitIndex)
+                    ReportHelpers.Points(PointIndex).Results(47, UnitIndex) = GetMaxThrowRatio(UnitIndex)
+                    ReportHelpers.Points(PointIndex).Results(48, UnitIndex) = GetMaxThrowRatioAlternate(UnitIndex)
+                    ReportHelpers.Points(PointIndex).Results(49, UnitIndex) = .ACI_ErrorsFound
                 End With
             End If
         End With

@@ -51,7 +51,7 @@ Partial Public Class MainForm
         _baseTitle = Me.Text
 
         ' Order matters: SetupGridColumns adds the rows whose count InitializeRowData uses to size
-        ' Points, and InitializeRowData creates Controls(1 to 10) and Labels before the loop below
+        ' Points, and InitializeRowData creates Controls(1 to 10) and Units before the loop below
         ' and ResetReport use them.
         SetupGridColumns()
         InitializeRowData()
@@ -66,19 +66,19 @@ Partial Public Class MainForm
         Next
 
         With ReportHelpers.Layout
-            .Footer = "MMscfd"
-            .Prefix = "HP"
-            .Header = "° F"
-            .Title = "psiG"
-            .Suffix = "scf/hr"
-            .Caption = "psiA"
+            .FlowUnit = "MMscfd"
+            .PowerUnit = "HP"
+            .TemperatureUnit = "° F"
+            .PressureUnit = "psiG"
+            .FuelRateUnit = "scf/hr"
+            .AbsPressureUnit = "psiA"
         End With
 
         ResetReport()
         LoadRecentPlaces()
         LoadRecentFiles()
 
-        ReportHelpers.SelectedIndex = 2
+        ReportHelpers.CalculationMethod = 2
 
         ' These handlers are attached only after ConfigureUnitConverters has set the units, so the
         ' setup assignments run before any handler exists.
@@ -155,16 +155,16 @@ Partial Public Class MainForm
                 If File.Exists(commandText) Then
                     ' The extension match ignores case, so ".EPF2" is accepted.
                     If String.Equals(Path.GetExtension(commandText).ToLower, extension.ToLower) Then
-                        ' OutputDirectory holds the full file path, not only the folder.
-                        ReportHelpers.OutputDirectory = commandText
+                        ' ProjectPath holds the full file path, not only the folder.
+                        ReportHelpers.ProjectPath = commandText
                         LoadBinaryFile(commandText)
 
                         ' This keeps the text before the last path separator, e.g. "C:\Data\a.epf2"
                         ' gives "C:\Data".
-                        AddRecentPlace(Strings.Left(ReportHelpers.OutputDirectory, ReportHelpers.OutputDirectory.LastIndexOf(Path.DirectorySeparatorChar)))
+                        AddRecentPlace(Strings.Left(ReportHelpers.ProjectPath, ReportHelpers.ProjectPath.LastIndexOf(Path.DirectorySeparatorChar)))
 
-                        AddRecentFile(ReportHelpers.OutputDirectory)
-                        Me.Text = _baseTitle & " File: " & ReportHelpers.ShortenPath(ReportHelpers.OutputDirectory, 50)
+                        AddRecentFile(ReportHelpers.ProjectPath)
+                        Me.Text = _baseTitle & " File: " & ReportHelpers.ShortenPath(ReportHelpers.ProjectPath, 50)
                     Else
                         msg.Display("File is not an " & descriptor & " file.", vbOKOnly, "File Load Error")
                     End If
@@ -215,16 +215,16 @@ Partial Public Class MainForm
     Private Sub InitializeRowData()
         Dim i As Integer
 
-        'Size interval array.
+        'Size the points' arrays.
         For i = 0 To Grid1.RowCount - 1
-            ' Points needs an entry for every grid row. Intervals has 7 slots (0 to 6) and Data is
-            ' 50 × 11.
-            ReportHelpers.Points(i).Values = New Single(6) {}
-            ReportHelpers.Points(i).Cells = New Object(49, 10) {}
+            ' Points needs an entry for every grid row. SuctionTemperature has 7 slots (0 to 6) and
+            ' Results is 50 × 11.
+            ReportHelpers.Points(i).SuctionTemperature = New Single(6) {}
+            ReportHelpers.Points(i).Results = New Object(49, 10) {}
         Next
 
         ' Upper bound 10 gives 11 labels. Index 0 is unused because the loops run from 1 to 10.
-        ReportHelpers.Layout.Labels = New ReportHelpers.LabelPair(10) {}
+        ReportHelpers.Layout.Units = New ReportHelpers.LabelPair(10) {}
 
         For i = 1 To 10
             ReportHelpers.Controls(i) = New eRCM_Kernel.eRCM_KernelControl
@@ -242,16 +242,16 @@ Partial Public Class MainForm
         lblBaseConditions.Visible = False
 
         With ReportHelpers.Layout
-            .Margin = 14.7
-            .Padding = 14.7
-            .Spacing = 60
+            .AtmPressure = 14.7
+            .BasePressure = 14.7
+            .BaseTemperature = 60
         End With
 
         For i = 1 To 10
             ReportHelpers.Controls(i).Reset()
-            With ReportHelpers.Layout.Labels(i)
-                .Key = ""
-                .Value = ""
+            With ReportHelpers.Layout.Units(i)
+                .FileName = ""
+                .ModelName = ""
             End With
         Next
 
@@ -278,13 +278,13 @@ Partial Public Class MainForm
         End With
 
         ' Erase file name, reset form title to default.
-        ReportHelpers.OutputDirectory = ""
+        ReportHelpers.ProjectPath = ""
         Me.Text = _baseTitle
 
-        ReportHelpers.Scale = 0
+        ReportHelpers.SpecifiedFlow = 0
 
         ' // Reset Points Units
-        ReportHelpers.SelectedIndex = 2
+        ReportHelpers.CalculationMethod = 2
 
         ' Change units combobox default
         ListBox1.Items.Clear()
@@ -296,13 +296,13 @@ Partial Public Class MainForm
         mnuMaxFlow.Checked = True
         mnuMaxAllowedLoad.Checked = False
         mnuSpecFlow.Checked = False
-        ReportHelpers.CurrentPage = 0
-        ReportHelpers.IsLoaded = False
-        ReportHelpers.IsPrinting = False
+        ReportHelpers.PointCount = 0
+        ReportHelpers.LoadingFile = False
+        ReportHelpers.DataChanged = False
 
-        ' PageDirty is cleared for 0 to 10, one more entry than the 1-to-10 loops.
+        ' UnitCalculated is cleared for 0 to 10, one more entry than the 1-to-10 loops.
         For i = 0 To 10
-            ReportHelpers.PageDirty(i) = False
+            ReportHelpers.UnitCalculated(i) = False
         Next
     End Sub
 
@@ -366,11 +366,11 @@ Partial Public Class MainForm
         With ReportHelpers.Layout
             Dim i As Integer
             For i = 1 To 10
-                With .Labels(i)
-                    ' A label with a non-blank Key shows as "03: value (key)". Otherwise only "03"
+                With .Units(i)
+                    ' A unit with a file name shows as "03: model name (file)". Otherwise only "03"
                     ' is shown.
-                    If Trim(.Key) <> "" Then
-                        ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.Value) & " (" & Trim(.Key) & ")")
+                    If Trim(.FileName) <> "" Then
+                        ListBox1.Items.Add(Format(i, "00") & ": " & Trim(.ModelName) & " (" & Trim(.FileName) & ")")
                     Else
                         ListBox1.Items.Add(Format(i, "00"))
                     End If

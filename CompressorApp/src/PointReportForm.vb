@@ -19,8 +19,8 @@ Public Class PointReportForm
     End Sub
 
     ''' <summary>
-    ''' The combo lists points 1 to CurrentPage, so item index i holds point i+1. Setting
-    ''' SelectedIndex to 0 throws when CurrentPage is below 1.
+    ''' The combo lists points 1 to PointCount, so item index i holds point i+1. Setting
+    ''' SelectedIndex to 0 throws when PointCount is below 1.
     ''' </summary>
     Private Sub PointReportForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -32,21 +32,21 @@ Public Class PointReportForm
         ReportHelpers.SetDoubleBuffered(Grid1, True)
         ComboBox1.Items.Clear()
 
-        For i As Integer = 1 To ReportHelpers.CurrentPage
+        For i As Integer = 1 To ReportHelpers.PointCount
             ComboBox1.Items.Add(i)
         Next
 
         ComboBox1.SelectedIndex = 0
 
-        Select Case ReportHelpers.SelectedIndex
+        Select Case ReportHelpers.CalculationMethod
             Case 1
                 lblReportTitle.Text = ReportHelpers.Resources.GetString("sMethod1")
             Case 2
                 lblReportTitle.Text = ReportHelpers.Resources.GetString("sMethod2")
             Case 10
-                lblReportTitle.Text = ReportHelpers.Resources.GetString("sMethod10") & " = " & Format(ReportHelpers.Scale, "####0.00") & " " & ReportHelpers.Layout.Footer
+                lblReportTitle.Text = ReportHelpers.Resources.GetString("sMethod10") & " = " & Format(ReportHelpers.SpecifiedFlow, "####0.00") & " " & ReportHelpers.Layout.FlowUnit
             Case 11
-                lblReportTitle.Text = ReportHelpers.Resources.GetString("sMethod11") & " = " & Format(ReportHelpers.Scale, "####0.00") & " " & ReportHelpers.Layout.Footer
+                lblReportTitle.Text = ReportHelpers.Resources.GetString("sMethod11") & " = " & Format(ReportHelpers.SpecifiedFlow, "####0.00") & " " & ReportHelpers.Layout.FlowUnit
         End Select
 
         ' Order matters here. InitGrid creates the rows that FillColumnLabels and FillReport write
@@ -72,51 +72,51 @@ Public Class PointReportForm
         'OUTPUTS:       none
         'PURPOSE:       fill report column labels
         '=================================================================================
-        Grid1.Item(0, 0).Value = ReportHelpers.Resources.GetString("sReport00") & " (" & ReportHelpers.Layout.Prefix & ")"
-        Grid1.Item(0, 1).Value = ReportHelpers.Resources.GetString("sReport01") & " (" & ReportHelpers.Layout.Footer & ")"
-        Grid1.Item(0, 2).Value = ReportHelpers.Resources.GetString("sReport02") & " (" & ReportHelpers.Layout.Prefix & "/" & ReportHelpers.Layout.Footer & ")"
+        Grid1.Item(0, 0).Value = ReportHelpers.Resources.GetString("sReport00") & " (" & ReportHelpers.Layout.PowerUnit & ")"
+        Grid1.Item(0, 1).Value = ReportHelpers.Resources.GetString("sReport01") & " (" & ReportHelpers.Layout.FlowUnit & ")"
+        Grid1.Item(0, 2).Value = ReportHelpers.Resources.GetString("sReport02") & " (" & ReportHelpers.Layout.PowerUnit & "/" & ReportHelpers.Layout.FlowUnit & ")"
         Grid1.Item(0, 3).Value = ReportHelpers.Resources.GetString("sReport03") & " (%)"
-        Grid1.Item(0, 4).Value = ReportHelpers.Resources.GetString("sReport04") & " (" & ReportHelpers.Layout.Suffix & ")"
+        Grid1.Item(0, 4).Value = ReportHelpers.Resources.GetString("sReport04") & " (" & ReportHelpers.Layout.FuelRateUnit & ")"
         Grid1.Item(0, 5).Value = ReportHelpers.Resources.GetString("sReport05") & " (RPM)"
         Grid1.Item(0, 6).Value = ReportHelpers.Resources.GetString("sReport06")
-        Grid1.Item(0, 7).Value = ReportHelpers.Resources.GetString("sReport07") & " (" & ReportHelpers.Layout.Title & ")"
-        Grid1.Item(0, 8).Value = ReportHelpers.Resources.GetString("sReport08") & " (" & ReportHelpers.Layout.Title & ")"
-        Grid1.Item(0, 9).Value = ReportHelpers.Resources.GetString("sReport09") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 10).Value = ReportHelpers.Resources.GetString("sReport10") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 11).Value = ReportHelpers.Resources.GetString("sReport11") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 12).Value = ReportHelpers.Resources.GetString("sReport12") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 13).Value = ReportHelpers.Resources.GetString("sReport13") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 14).Value = ReportHelpers.Resources.GetString("sReport14") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 15).Value = ReportHelpers.Resources.GetString("sReport15") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 7).Value = ReportHelpers.Resources.GetString("sReport07") & " (" & ReportHelpers.Layout.PressureUnit & ")"
+        Grid1.Item(0, 8).Value = ReportHelpers.Resources.GetString("sReport08") & " (" & ReportHelpers.Layout.PressureUnit & ")"
+        Grid1.Item(0, 9).Value = ReportHelpers.Resources.GetString("sReport09") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 10).Value = ReportHelpers.Resources.GetString("sReport10") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 11).Value = ReportHelpers.Resources.GetString("sReport11") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 12).Value = ReportHelpers.Resources.GetString("sReport12") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 13).Value = ReportHelpers.Resources.GetString("sReport13") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 14).Value = ReportHelpers.Resources.GetString("sReport14") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 15).Value = ReportHelpers.Resources.GetString("sReport15") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 16).Value = ReportHelpers.Resources.GetString("sReport16") & " (RPM)"
-        Grid1.Item(0, 17).Value = ReportHelpers.Resources.GetString("sReport17") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 17).Value = ReportHelpers.Resources.GetString("sReport17") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 18).Value = ReportHelpers.Resources.GetString("sReport18") & " (%)"
         Grid1.Item(0, 19).Value = ReportHelpers.Resources.GetString("sReport19") & " (RPM)"
         Grid1.Item(0, 20).Value = ReportHelpers.Resources.GetString("sReport20")
-        Grid1.Item(0, 21).Value = ReportHelpers.Resources.GetString("sReport21") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 21).Value = ReportHelpers.Resources.GetString("sReport21") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 22).Value = ReportHelpers.Resources.GetString("sReport22") & " (%)"
-        Grid1.Item(0, 23).Value = ReportHelpers.Resources.GetString("sReport23") & " (" & ReportHelpers.Layout.Header & ")"
+        Grid1.Item(0, 23).Value = ReportHelpers.Resources.GetString("sReport23") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
         Grid1.Item(0, 24).Value = ReportHelpers.Resources.GetString("sReport24")
-        Grid1.Item(0, 25).Value = ReportHelpers.Resources.GetString("sReport25") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 25).Value = ReportHelpers.Resources.GetString("sReport25") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 26).Value = ReportHelpers.Resources.GetString("sReport26") & " (%)"
-        Grid1.Item(0, 27).Value = ReportHelpers.Resources.GetString("sReport27") & " (" & ReportHelpers.Layout.Header & ")"
+        Grid1.Item(0, 27).Value = ReportHelpers.Resources.GetString("sReport27") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
         Grid1.Item(0, 28).Value = ReportHelpers.Resources.GetString("sReport28")
-        Grid1.Item(0, 29).Value = ReportHelpers.Resources.GetString("sReport29") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 29).Value = ReportHelpers.Resources.GetString("sReport29") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 30).Value = ReportHelpers.Resources.GetString("sReport30") & " (%)"
-        Grid1.Item(0, 31).Value = ReportHelpers.Resources.GetString("sReport31") & " (" & ReportHelpers.Layout.Header & ")"
+        Grid1.Item(0, 31).Value = ReportHelpers.Resources.GetString("sReport31") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
         Grid1.Item(0, 32).Value = ReportHelpers.Resources.GetString("sReport32")
-        Grid1.Item(0, 33).Value = ReportHelpers.Resources.GetString("sReport33") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 33).Value = ReportHelpers.Resources.GetString("sReport33") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 34).Value = ReportHelpers.Resources.GetString("sReport34") & " (%)"
-        Grid1.Item(0, 35).Value = ReportHelpers.Resources.GetString("sReport35") & " (" & ReportHelpers.Layout.Header & ")"
+        Grid1.Item(0, 35).Value = ReportHelpers.Resources.GetString("sReport35") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
         Grid1.Item(0, 36).Value = ReportHelpers.Resources.GetString("sReport36")
-        Grid1.Item(0, 37).Value = ReportHelpers.Resources.GetString("sReport37") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 37).Value = ReportHelpers.Resources.GetString("sReport37") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 38).Value = ReportHelpers.Resources.GetString("sReport38") & " (%)"
-        Grid1.Item(0, 39).Value = ReportHelpers.Resources.GetString("sReport39") & " (" & ReportHelpers.Layout.Header & ")"
+        Grid1.Item(0, 39).Value = ReportHelpers.Resources.GetString("sReport39") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
         Grid1.Item(0, 40).Value = ReportHelpers.Resources.GetString("sReport40")
-        Grid1.Item(0, 41).Value = ReportHelpers.Resources.GetString("sReport41") & " (" & ReportHelpers.Layout.Prefix & ")"
+        Grid1.Item(0, 41).Value = ReportHelpers.Resources.GetString("sReport41") & " (" & ReportHelpers.Layout.PowerUnit & ")"
         Grid1.Item(0, 42).Value = ReportHelpers.Resources.GetString("sReport42") & " (%)"
-        Grid1.Item(0, 43).Value = ReportHelpers.Resources.GetString("sReport43") & " (" & ReportHelpers.Layout.Header & ")"
-        Grid1.Item(0, 44).Value = ReportHelpers.Resources.GetString("sReport44") & " (" & ReportHelpers.Layout.Header & ")"
+        Grid1.Item(0, 43).Value = ReportHelpers.Resources.GetString("sReport43") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
+        Grid1.Item(0, 44).Value = ReportHelpers.Resources.GetString("sReport44") & " (" & ReportHelpers.Layout.TemperatureUnit & ")"
         Grid1.Item(0, 45).Value = ReportHelpers.Resources.GetString("sReport45") & " (deg)"
         Grid1.Item(0, 46).Value = ReportHelpers.Resources.GetString("sReport46") & " (%)"
         Grid1.Item(0, 47).Value = ReportHelpers.Resources.GetString("sReport47") & " (%)"
@@ -126,7 +126,7 @@ Public Class PointReportForm
         Dim modelName As String
         ' A blank model name leaves the designer heading "Model#n" on that column.
         For m = 1 To 10
-            modelName = (Trim(ReportHelpers.Layout.Labels(m).Value))
+            modelName = (Trim(ReportHelpers.Layout.Units(m).ModelName))
             If modelName <> "" Then
                 ' Model m goes in grid column m+1, after the label and check box columns.
                 Grid1.Columns(m + 1).HeaderText = modelName
@@ -136,7 +136,7 @@ Public Class PointReportForm
 
     ''' <summary>
     ''' pointIndex is the 1-based point number, not the combo's 0-based index. Columns of models
-    ''' whose PageDirty is False are not written, so they keep whatever they already hold.
+    ''' whose UnitCalculated is False are not written, so they keep whatever they already hold.
     ''' </summary>
     Private Sub FillReport(ByVal pointIndex As Integer)
         '=================================================================================
@@ -149,18 +149,18 @@ Public Class PointReportForm
         With Grid1
             'copy the values
             For modelnr = 1 To 10
-                If ReportHelpers.PageDirty(modelnr) Then
+                If ReportHelpers.UnitCalculated(modelnr) Then
                     For c = 1 To 49
                         ' A result of -2000000000 is shown as an empty cell rather than a number.
-                        If ReportHelpers.Points(pointIndex).Cells(c, modelnr) <> -2000000000 Then
-                            .Item(modelnr + 1, c - 1).Value = Format(ReportHelpers.Points(pointIndex).Cells(c, modelnr), "#####0.000")
+                        If ReportHelpers.Points(pointIndex).Results(c, modelnr) <> -2000000000 Then
+                            .Item(modelnr + 1, c - 1).Value = Format(ReportHelpers.Points(pointIndex).Results(c, modelnr), "#####0.000")
                         Else
                             .Item(modelnr + 1, c - 1).Value = ""
                         End If
                     Next
                     ' Row 48 is written twice. The formatted Results(49) is replaced here by "Y"
                     ' when it is 0 and by "N" for any other value.
-                    If ReportHelpers.Points(pointIndex).Cells(49, modelnr) = 0 Then
+                    If ReportHelpers.Points(pointIndex).Results(49, modelnr) = 0 Then
                         .Item(modelnr + 1, 48).Value = "Y"
                     Else
                         .Item(modelnr + 1, 48).Value = "N"
@@ -399,7 +399,7 @@ Public Class PointReportForm
 
         savedIndex = ComboBox1.SelectedIndex
 
-        For p As Integer = 1 To ReportHelpers.CurrentPage
+        For p As Integer = 1 To ReportHelpers.PointCount
 
             currentIndex = currentIndex + 1
             ' Setting SelectedIndex fires the change handler and refills the grid, so the rows
@@ -477,15 +477,15 @@ Public Class PointReportForm
 
         printText = printText & vbNewLine
         printText = printText & lm & "Method used for Optimization: " & vbNewLine
-        Select Case ReportHelpers.SelectedIndex
+        Select Case ReportHelpers.CalculationMethod
             Case 1
                 printText = printText & lm & "Best Load" & vbNewLine
             Case 2
                 printText = printText & lm & "Best Flow" & vbNewLine
             Case 10
-                printText = printText & lm & "Desired Flow = " & Format(ReportHelpers.Scale, "####0.00") & " " & ReportHelpers.Layout.Footer & vbNewLine
+                printText = printText & lm & "Desired Flow = " & Format(ReportHelpers.SpecifiedFlow, "####0.00") & " " & ReportHelpers.Layout.FlowUnit & vbNewLine
             Case 11
-                printText = printText & lm & "Best Load at Flow = " & Format(ReportHelpers.Scale, "####0.00") & " " & ReportHelpers.Layout.Footer & vbNewLine
+                printText = printText & lm & "Best Load at Flow = " & Format(ReportHelpers.SpecifiedFlow, "####0.00") & " " & ReportHelpers.Layout.FlowUnit & vbNewLine
         End Select
 
         '----- Point Number
@@ -500,14 +500,14 @@ Public Class PointReportForm
 
         Dim fmt As String = "####0.00"
         With ReportHelpers.Points(s)
-            printText = printText & lm & "Suction Pressure Range    : " & Strings.Right((Space(12) & Format(.X, fmt)), 12) & " " & ReportHelpers.Layout.Title & vbNewLine
-            printText = printText & lm & "Discharge Pressure Range  : " & Strings.Right((Space(12) & Format(.Y, fmt)), 12) & " " & ReportHelpers.Layout.Title & vbNewLine
-            printText = printText & lm & "Suction Temperature Stg-1 : " & Strings.Right((Space(12) & Format(.Values(1), fmt)), 12) & " " & ReportHelpers.Layout.Header & vbNewLine
-            printText = printText & lm & "Suction Temperature Stg-2 : " & Strings.Right((Space(12) & Format(.Values(2), fmt)), 12) & " " & ReportHelpers.Layout.Header & vbNewLine
-            printText = printText & lm & "Suction Temperature Stg-3 : " & Strings.Right((Space(12) & Format(.Values(3), fmt)), 12) & " " & ReportHelpers.Layout.Header & vbNewLine
-            printText = printText & lm & "Suction Temperature Stg-4 : " & Strings.Right((Space(12) & Format(.Values(4), fmt)), 12) & " " & ReportHelpers.Layout.Header & vbNewLine
-            printText = printText & lm & "Suction Temperature Stg-5 : " & Strings.Right((Space(12) & Format(.Values(5), fmt)), 12) & " " & ReportHelpers.Layout.Header & vbNewLine
-            printText = printText & lm & "Suction Temperature Stg-6 : " & Strings.Right((Space(12) & Format(.Values(6), fmt)), 12) & " " & ReportHelpers.Layout.Header & vbNewLine
+            printText = printText & lm & "Suction Pressure Range    : " & Strings.Right((Space(12) & Format(.SuctionPressure, fmt)), 12) & " " & ReportHelpers.Layout.PressureUnit & vbNewLine
+            printText = printText & lm & "Discharge Pressure Range  : " & Strings.Right((Space(12) & Format(.DischargePressure, fmt)), 12) & " " & ReportHelpers.Layout.PressureUnit & vbNewLine
+            printText = printText & lm & "Suction Temperature Stg-1 : " & Strings.Right((Space(12) & Format(.SuctionTemperature(1), fmt)), 12) & " " & ReportHelpers.Layout.TemperatureUnit & vbNewLine
+            printText = printText & lm & "Suction Temperature Stg-2 : " & Strings.Right((Space(12) & Format(.SuctionTemperature(2), fmt)), 12) & " " & ReportHelpers.Layout.TemperatureUnit & vbNewLine
+            printText = printText & lm & "Suction Temperature Stg-3 : " & Strings.Right((Space(12) & Format(.SuctionTemperature(3), fmt)), 12) & " " & ReportHelpers.Layout.TemperatureUnit & vbNewLine
+            printText = printText & lm & "Suction Temperature Stg-4 : " & Strings.Right((Space(12) & Format(.SuctionTemperature(4), fmt)), 12) & " " & ReportHelpers.Layout.TemperatureUnit & vbNewLine
+            printText = printText & lm & "Suction Temperature Stg-5 : " & Strings.Right((Space(12) & Format(.SuctionTemperature(5), fmt)), 12) & " " & ReportHelpers.Layout.TemperatureUnit & vbNewLine
+            printText = printText & lm & "Suction Temperature Stg-6 : " & Strings.Right((Space(12) & Format(.SuctionTemperature(6), fmt)), 12) & " " & ReportHelpers.Layout.TemperatureUnit & vbNewLine
         End With
 
         printText = printText & lm & vbNewLine & vbNewLine

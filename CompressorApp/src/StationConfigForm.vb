@@ -1,19 +1,19 @@
 Public Class StationConfigForm
 
     ''' <summary>
-    ''' Grid rows are copied back into Layout.Labels before the dialog closes, so nothing typed is
+    ''' Grid rows are copied back into Layout.Units before the dialog closes, so nothing typed is
     ''' lost on Continue.
     ''' </summary>
     Private Sub cmdContinue_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdContinue.Click
         SaveGrid()
 
         With ReportHelpers.Layout
-            .Margin = UnitConvertAtmPress.ReturnValue
-            .Padding = UnitConvertBasePress.ReturnValue
-            .Spacing = UnitConvertBaseTemp.ReturnValue
+            .AtmPressure = UnitConvertAtmPress.ReturnValue
+            .BasePressure = UnitConvertBasePress.ReturnValue
+            .BaseTemperature = UnitConvertBaseTemp.ReturnValue
             ' Both pressures share this one unit; the base pressure control is kept in the same
             ' unit by UnitsChanged.
-            .Caption = UnitConvertAtmPress.DisplayUnit
+            .AbsPressureUnit = UnitConvertAtmPress.DisplayUnit
         End With
 
         Close()
@@ -28,14 +28,12 @@ Public Class StationConfigForm
         LoadGrid()
 
         With ReportHelpers.Layout
-            ' Atmospheric pressure is stored in Margin, base pressure in Padding and base
-            ' temperature in Spacing.
-            UnitConvertAtmPress.DisplayUnit = .Caption
-            UnitConvertAtmPress.ReturnValue = .Margin
-            UnitConvertBasePress.DisplayUnit = .Caption
-            UnitConvertBasePress.ReturnValue = .Padding
-            UnitConvertBaseTemp.DisplayUnit = .Header
-            UnitConvertBaseTemp.ReturnValue = .Spacing
+            UnitConvertAtmPress.DisplayUnit = .AbsPressureUnit
+            UnitConvertAtmPress.ReturnValue = .AtmPressure
+            UnitConvertBasePress.DisplayUnit = .AbsPressureUnit
+            UnitConvertBasePress.ReturnValue = .BasePressure
+            UnitConvertBaseTemp.DisplayUnit = .TemperatureUnit
+            UnitConvertBaseTemp.ReturnValue = .BaseTemperature
         End With
 
     End Sub
@@ -43,15 +41,15 @@ Public Class StationConfigForm
     Private Sub LoadGrid()
         Dim lcnt As Int32
 
-        ' Labels are indexed 1 to 10 and map to grid rows 0 to 9; column 1 holds the name and
+        ' Units are indexed 1 to 10 and map to grid rows 0 to 9; column 1 holds the name and
         ' column 3 the file path.
         For lcnt = 1 To 10
-            With ReportHelpers.Layout.Labels(lcnt)
-                Grid1.Item(3, lcnt - 1).Value = .Key
-                ' A blank name gets a default such as "Model #3", written back into Labels as
+            With ReportHelpers.Layout.Units(lcnt)
+                Grid1.Item(3, lcnt - 1).Value = .FileName
+                ' A blank name gets a default such as "Model #3", written back into Units as
                 ' well.
-                If Trim(.Value) = "" Then .Value = "Model #" & Format(lcnt, "")
-                Grid1.Item(1, lcnt - 1).Value = .Value
+                If Trim(.ModelName) = "" Then .ModelName = "Model #" & Format(lcnt, "")
+                Grid1.Item(1, lcnt - 1).Value = .ModelName
             End With
         Next
     End Sub
@@ -95,13 +93,13 @@ Public Class StationConfigForm
         Dim lcnt As Int32
 
         For lcnt = 1 To 10
-            With ReportHelpers.Layout.Labels(lcnt)
+            With ReportHelpers.Layout.Units(lcnt)
 
-                ' Empty cells become "" so Key and Value are never Nothing.
+                ' Empty cells become "" so FileName and ModelName are never Nothing.
                 If Grid1.Item(3, lcnt - 1).Value = Nothing Then Grid1.Item(3, lcnt - 1).Value = ""
-                .Key = Grid1.Item(3, lcnt - 1).Value
+                .FileName = Grid1.Item(3, lcnt - 1).Value
                 If Grid1.Item(1, lcnt - 1).Value = Nothing Then Grid1.Item(1, lcnt - 1).Value = ""
-                .Value = Grid1.Item(1, lcnt - 1).Value
+                .ModelName = Grid1.Item(1, lcnt - 1).Value
             End With
         Next
     End Sub
@@ -141,7 +139,7 @@ Public Class StationConfigForm
             End If
         Next
 
-        ' A drop is saved into Labels right away.
+        ' A drop is saved into Units right away.
         SaveGrid()
 
 
@@ -212,7 +210,7 @@ Public Class StationConfigForm
             End Try
         End If
 
-        ReportHelpers.IsPrinting = True
+        ReportHelpers.DataChanged = True
 
     End Sub
 

@@ -10,7 +10,7 @@ Public Class HelpAndToolsTests
     Private ReadOnly _main As MainForm = StartTests.StartMainWindow()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ReportHelpers.IsPrinting = False
+        ReportHelpers.DataChanged = False
         StartTests.AnswerNo = False
         _main.Close()
         _answers.Dispose()
@@ -58,7 +58,7 @@ Public Class HelpAndToolsTests
 
     <Fact>
     Public Sub ExitWithUnsavedChangesAsksAndNoKeepsTheProgramOpen()
-        ReportHelpers.IsPrinting = True
+        ReportHelpers.DataChanged = True
         StartTests.AnswerNo = True
         _main.mnuExit.PerformClick()
         Assert.Contains(StartTests.Answered, Function(t) t.Contains(ReportHelpers.Resources.GetString("sNotSavedWarning")))
@@ -67,7 +67,7 @@ Public Class HelpAndToolsTests
 
     <Fact>
     Public Sub ViewerOfAMissingUnitFileOpensTheStationConfiguration()
-        ReportHelpers.Layout.Labels(1).Key = Path.Combine(Path.GetTempPath(), "no such unit.rvf")
+        ReportHelpers.Layout.Units(1).FileName = Path.Combine(Path.GetTempPath(), "no such unit.rvf")
         _main.ListBox1.SelectedIndex = 0
         _main.mnueRCMViewer.PerformClick()
         Assert.NotNull(Shown("StationConfigForm"))

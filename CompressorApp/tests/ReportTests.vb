@@ -17,7 +17,7 @@ Public Class ReportTests
 
     Private Sub ConfigureStation(ParamArray ByVal unitFiles As String())
         For i = 0 To unitFiles.Length - 1
-            ReportHelpers.Layout.Labels(i + 1).Key = unitFiles(i)
+            ReportHelpers.Layout.Units(i + 1).FileName = unitFiles(i)
         Next
         _main.mnuConfigStation.PerformClick()
     End Sub
@@ -45,7 +45,7 @@ Public Class ReportTests
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        ReportHelpers.IsPrinting = False
+        ReportHelpers.DataChanged = False
         _main.Close()
         _answers.Dispose()
     End Sub
@@ -63,18 +63,18 @@ Public Class ReportTests
         EnterPoint(2, "65", "400", "80", "110", "110", "110")
         _main.cmdMakeReports.PerformClick()
 
-        Assert.Equal(3, ReportHelpers.CurrentPage)
+        Assert.Equal(3, ReportHelpers.PointCount)
         For p = 1 To 3
             For u = 1 To 2
-                Assert.True(CSng(ReportHelpers.Points(p).Cells(1, u)) > 0)
-                Assert.True(CSng(ReportHelpers.Points(p).Cells(2, u)) > 0)
+                Assert.True(CSng(ReportHelpers.Points(p).Results(1, u)) > 0)
+                Assert.True(CSng(ReportHelpers.Points(p).Results(2, u)) > 0)
             Next
         Next
-        Assert.NotEqual(ReportHelpers.Points(1).Cells(1, 2), ReportHelpers.Points(3).Cells(1, 2))
-        Assert.True(CSng(ReportHelpers.Points(1).Cells(34, 3)) > 0)
+        Assert.NotEqual(ReportHelpers.Points(1).Results(1, 2), ReportHelpers.Points(3).Results(1, 2))
+        Assert.True(CSng(ReportHelpers.Points(1).Results(34, 3)) > 0)
         Dim shown = Assert.Single(StartTests.Reports)
-        Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 1), "#####0.000"), shown(1, 2))
-        Assert.Equal(Format(ReportHelpers.Points(1).Cells(2, 2), "#####0.000"), shown(1, 3))
+        Assert.Equal(Format(ReportHelpers.Points(1).Results(2, 1), "#####0.000"), shown(1, 2))
+        Assert.Equal(Format(ReportHelpers.Points(1).Results(2, 2), "#####0.000"), shown(1, 3))
     End Sub
 
     ' Job 4: a specified flow finds the speed at which the unit gives it.
@@ -83,13 +83,13 @@ Public Class ReportTests
         ConfigureStation(Sample("Unit #2.rvf"))
         EnterPoint(0, "60", "450", "80", "110")
         _main.cmdMakeReports.PerformClick()
-        Dim maxFlow As Single = CSng(ReportHelpers.Points(1).Cells(2, 1))
-        ReportHelpers.Scale = CSng(Math.Round(maxFlow * 0.9, 2))
+        Dim maxFlow As Single = CSng(ReportHelpers.Points(1).Results(2, 1))
+        ReportHelpers.SpecifiedFlow = CSng(Math.Round(maxFlow * 0.9, 2))
         _main.mnuSpecFlow.PerformClick()
-        Assert.Equal(10, ReportHelpers.SelectedIndex)
+        Assert.Equal(10, ReportHelpers.CalculationMethod)
         _main.cmdMakeReports.PerformClick()
-        Assert.Equal(ReportHelpers.Scale, CSng(ReportHelpers.Points(1).Cells(2, 1)), 1)
-        Assert.True(CSng(ReportHelpers.Points(1).Cells(6, 1)) < CSng(ReportHelpers.Points(1).Cells(20, 1)))
+        Assert.Equal(ReportHelpers.SpecifiedFlow, CSng(ReportHelpers.Points(1).Results(2, 1)), 1)
+        Assert.True(CSng(ReportHelpers.Points(1).Results(6, 1)) < CSng(ReportHelpers.Points(1).Results(20, 1)))
     End Sub
 
     ' Job 7: a legacy .epf project loads its base conditions, unit files and points, in the default
@@ -108,8 +108,8 @@ Public Class ReportTests
         PickUnit(_main.UnitConvertPressure, "bar")
         _main.mnuRecentFile1.Text = legacy
         _main.mnuRecentFile1.PerformClick()
-        Assert.Equal(14.65!, ReportHelpers.Layout.Padding)
-        Assert.Equal("psiG", ReportHelpers.Layout.Title)
+        Assert.Equal(14.65!, ReportHelpers.Layout.BasePressure)
+        Assert.Equal("psiG", ReportHelpers.Layout.PressureUnit)
         Assert.Equal("01: Legacy unit (" & Sample("Unit #1.rvf") & ")", CStr(_main.ListBox1.Items(0)))
         Assert.Equal("450", CStr(_main.Grid1(2, 0).Value))
         Assert.True(ReportHelpers.Controls(1).SuccessfulFileLoad)
@@ -142,7 +142,7 @@ Public Class ReportTests
             For Each pick In units
                 Assert.Equal(pick.Value, CType(reopened.Controls.Find(pick.Key.Name, True).Single(), UnitConversion.UnitConvert).DisplayUnit)
             Next
-            Assert.Equal(Sample("Unit #2.rvf"), ReportHelpers.Layout.Labels(1).Key)
+            Assert.Equal(Sample("Unit #2.rvf"), ReportHelpers.Layout.Units(1).FileName)
             Assert.True(reopened.mnuMaxAllowedLoad.Checked)
 
             ' A save that fails says so.
@@ -197,8 +197,8 @@ Public Class ReportTests
         station.Show()
         PasteInto(station.Grid1, 1, 0, "Station A" & vbCrLf)
         station.cmdContinue.PerformClick()
-        Assert.Equal("Station A", ReportHelpers.Layout.Labels(1).Value)
-        Assert.Equal("Model #2", ReportHelpers.Layout.Labels(2).Value)
+        Assert.Equal("Station A", ReportHelpers.Layout.Units(1).ModelName)
+        Assert.Equal("Model #2", ReportHelpers.Layout.Units(2).ModelName)
     End Sub
 
     ' Job 3: Remove Empty Rows closes the gaps between points, and the project saved after it opens
@@ -219,7 +219,7 @@ Public Class ReportTests
         _main.mnuRecentFile1.Text = file
         _main.mnuRecentFile1.PerformClick()
         Assert.Equal("65", CStr(_main.Grid1(1, 1).Value))
-        Assert.Equal("psiG", ReportHelpers.Layout.Title)
+        Assert.Equal("psiG", ReportHelpers.Layout.PressureUnit)
     End Sub
 
     ' The refusals the program makes: no points, a specified flow of zero, a file that is no unit
@@ -236,16 +236,16 @@ Public Class ReportTests
         ' A point no speed and load step can run is marked bad.
         EnterPoint(0, "80", "900", "80")
         _main.cmdMakeReports.PerformClick()
-        Assert.Equal(-1, CInt(ReportHelpers.Points(1).Cells(49, 1)))
+        Assert.Equal(-1, CInt(ReportHelpers.Points(1).Results(49, 1)))
         Assert.Equal("N", StartTests.Reports.Last()(48, 2))
 
         _main.mnuSpecFlow.PerformClick()
         Assert.True(Said("sBadFlow"))
-        Assert.Equal(2, ReportHelpers.SelectedIndex)
+        Assert.Equal(2, ReportHelpers.CalculationMethod)
 
         Dim notUnit As String = Path.Combine(Path.GetTempPath(), "not a unit.rvf")
         File.WriteAllText(notUnit, "nothing = here")
-        ReportHelpers.Layout.Spacing = 70
+        ReportHelpers.Layout.BaseTemperature = 70
         ConfigureStation(notUnit, Sample("Unit #2.rvf"))
         Assert.True(Said("sInvalidViewerFile"))
         Assert.Contains(StartTests.Answered, Function(t) t.Contains("Temperature base condition does NOT match"))
