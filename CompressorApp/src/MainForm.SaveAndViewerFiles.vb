@@ -334,7 +334,7 @@ Partial Public Class MainForm
                             ' 60 F is 519.67 R.
                             ReportHelpers.Controls(modelIndex).ACI_ChangeAmbientTempF(60) '520 R ambient temp   'eRCM 2
                             'change speed to max speed default
-                            ReportHelpers.Controls(modelIndex).ACI_ChangeSpeed(ReportHelpers.Controls(modelIndex).RangeInfo(1, 6))
+                            ReportHelpers.Controls(modelIndex).ACI_ChangeSpeed(ReportHelpers.Controls(modelIndex).RangeInfo(1, RangeType.RatedMaxSpd))
                             ReportHelpers.Controls(modelIndex).ACI_ChangeOperatingConditionsTs1Ps1PdN(ReportHelpers.Controls(modelIndex).RangeInfo(1, 11), ReportHelpers.Controls(modelIndex).RangeInfo(1, 1), ReportHelpers.Controls(modelIndex).RangeInfo(1, 3))
                         End If
                     End If

@@ -2,41 +2,40 @@ Partial Public Class MainForm
     Inherits Form
 
     ''' <summary>
-    ''' Scans speeds downward for a load step whose flow meets SpecifiedFlow. It then fills Results rows
-    ''' 1-49 for this unit and point from a single-point calculation at that speed and step. If no
-    ''' step matches, the point is handed to CalculateUnitPerformance.
+    ''' Scans speeds downward for a load step whose flow meets SpecifiedFlow. It then fills Results
+    ''' rows 1-49 for this unit and point from a single-point calculation at that speed and step. If
+    ''' no step matches, the point is handed to CalculateUnitPerformance.
     ''' </summary>
     Private Sub ComputeLoadStepResults(ByVal UnitIndex As Integer, ByVal PointIndex As Integer)
 
-        Dim Speed, Ps1, Tds5, SpeedArray(6) As Single
+        Dim Speed, Ps1, PdN, Ts(6) As Single
         Dim LoadStepStr As String
         Dim K As Integer
-        Dim SkipUnloaderRow2(6) As Single
+        Dim StageResults(6) As Single
         Dim ci As New ACI_Message_Box.ACIMsgBox
         Dim J As Integer
-        Dim MinBHP As Single = 999999
-        Dim MinBHPLoadStep As Integer = 0
-        Dim MaxBHPSpeed As Single = 0
+        Dim MatchFlow As Single = 999999
+        Dim MatchLoadStep As Integer = 0
+        Dim MatchSpeed As Single = 0
 
 
-        ' Tds5 holds the discharge pressure. SpeedArray holds the suction temperatures of stages 1
-        ' to 6, and index 0 is unused.
+        ' Ts holds the suction temperatures of stages 1 to 6, and index 0 is unused.
         Ps1 = ReportHelpers.Points(PointIndex).SuctionPressure
-        Tds5 = ReportHelpers.Points(PointIndex).DischargePressure
+        PdN = ReportHelpers.Points(PointIndex).DischargePressure
         For K = 1 To 6
-            SpeedArray(K) = ReportHelpers.Points(PointIndex).SuctionTemperature(K)
+            Ts(K) = ReportHelpers.Points(PointIndex).SuctionTemperature(K)
         Next
-        ' Flow must lie within 0.2% of SpecifiedFlow. For a SpecifiedFlow of 5 the tolerance is 0.01.
+        ' Flow must lie within 0.2% of SpecifiedFlow. For 5 the tolerance is 0.01.
         Dim Tolerance As Single = 0.002 * ReportHelpers.SpecifiedFlow
         With Grid1
 
 
-            ' Ambient temperature is passed in Rankine (°F + 459.67).
+            ' Base temperature is passed in Rankine (°F + 459.67).
             ReportHelpers.Controls(UnitIndex).ACI_ChangeBaseConditions(ReportHelpers.Layout.BasePressure, ReportHelpers.Layout.BaseTemperature + 459.67)
 
-            ' Speed falls in steps of 2 from RangeInfo(1, 6) to RangeInfo(1, 5). If the start is
+            ' Speed falls in steps of 2 from the rated maximum to the rated minimum. If the start is
             ' below the end, the body never runs and the fallback is used.
-            For Speed = ReportHelpers.Controls(UnitIndex).RangeInfo(1, 6) To ReportHelpers.Controls(UnitIndex).RangeInfo(1, 5) Step -2
+            For Speed = ReportHelpers.Controls(UnitIndex).RangeInfo(1, RangeType.RatedMaxSpd) To ReportHelpers.Controls(UnitIndex).RangeInfo(1, RangeType.RatedMinSpd) Step -2
                 ReportHelpers.Controls(UnitIndex).ACI_ChangeSpeed(Speed)
                 ' The allowed BHP depends on speed, so it is looked up again for every speed
                 ' tried.
@@ -45,11 +44,11 @@ Partial Public Class MainForm
                 ' with suction and discharge pressure, then the later-stage suction temperatures,
                 ' then the step 1 pressures. Only then are all load steps calculated.
                 ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepClrs(1)
-                ReportHelpers.Controls(UnitIndex).ACI_ChangeOperatingConditionsTs1Ps1PdN(SpeedArray(1), Ps1, Tds5)
+                ReportHelpers.Controls(UnitIndex).ACI_ChangeOperatingConditionsTs1Ps1PdN(Ts(1), Ps1, PdN)
                 ' The stage 1 suction temperature is already set by the call above, so this loop
                 ' starts at stage 2.
                 For K = 2 To ReportHelpers.Controls(UnitIndex).NumberOfStages
-                    ReportHelpers.Controls(UnitIndex).ACI_ChangeSuctTempF(SpeedArray(K), K, False)
+                    ReportHelpers.Controls(UnitIndex).ACI_ChangeSuctTempF(Ts(K), K, False)
                 Next K
                 ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepPressures(1)
                 ReportHelpers.Controls(UnitIndex).ACI_CalcAllLoadSteps()
@@ -60,9 +59,9 @@ Partial Public Class MainForm
                         ' nothing matches and the fallback below always runs. Within one speed,
                         ' the first qualifying step in step order is taken.
                         If Math.Abs(ReportHelpers.SpecifiedFlow - ReportHelpers.Controls(UnitIndex).ACI_OneVLineYFlow(J)) < Tolerance AndAlso ReportHelpers.CalculationMethod = 10 Then
-                            MinBHP = ReportHelpers.Controls(UnitIndex).ACI_OneVLineYFlow(J)
-                            MinBHPLoadStep = J
-                            MaxBHPSpeed = Speed
+                            MatchFlow = ReportHelpers.Controls(UnitIndex).ACI_OneVLineYFlow(J)
+                            MatchLoadStep = J
+                            MatchSpeed = Speed
                             ' Exit For leaves only the load-step loop. The speed loop keeps
                             ' running, so a match at a lower speed replaces an earlier one, and
                             ' the slowest matching speed is the one kept.
@@ -71,10 +70,10 @@ Partial Public Class MainForm
                     End If
                 Next J
             Next Speed
-            ' If MinBHP still holds the 999999 marker, no step matched. Results(49) gets -1 to
-            ' flag that. CalculateUnitPerformance then runs with CalculationMethod set to 2, and the
-            ' caller's value is put back afterwards.
-            If MinBHP = 999999 Then
+            ' If MatchFlow still holds the 999999 marker, no step matched. Results(49) gets -1 to
+            ' flag that. CalculateUnitPerformance then runs with CalculationMethod set to 2, and
+            ' the caller's value is put back afterwards.
+            If MatchFlow = 999999 Then
                 ReportHelpers.Points(PointIndex).Results(49, UnitIndex) = -1
                 K = ReportHelpers.CalculationMethod
                 ReportHelpers.CalculationMethod = 2
@@ -85,18 +84,18 @@ Partial Public Class MainForm
                 ' After the scan the unit is left at the last speed tried. The chosen speed and
                 ' step are therefore applied again from scratch and recalculated as a single point
                 ' before any result is read.
-                ReportHelpers.Controls(UnitIndex).ACI_ChangeSpeed(MaxBHPSpeed)
-                ReportHelpers.Controls(UnitIndex).ACI_SetFrameMaxAllowedBHP(ReportHelpers.Controls(UnitIndex).ACI_FindMaxAllowedBHP(MaxBHPSpeed))
-                ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepClrs(MinBHPLoadStep)
-                ReportHelpers.Controls(UnitIndex).ACI_ChangeOperatingConditionsTs1Ps1PdN(SpeedArray(1), Ps1, Tds5)
+                ReportHelpers.Controls(UnitIndex).ACI_ChangeSpeed(MatchSpeed)
+                ReportHelpers.Controls(UnitIndex).ACI_SetFrameMaxAllowedBHP(ReportHelpers.Controls(UnitIndex).ACI_FindMaxAllowedBHP(MatchSpeed))
+                ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepClrs(MatchLoadStep)
+                ReportHelpers.Controls(UnitIndex).ACI_ChangeOperatingConditionsTs1Ps1PdN(Ts(1), Ps1, PdN)
                 For K = 2 To ReportHelpers.Controls(UnitIndex).NumberOfStages
-                    ReportHelpers.Controls(UnitIndex).ACI_ChangeSuctTempF(SpeedArray(K), K, False)
+                    ReportHelpers.Controls(UnitIndex).ACI_ChangeSuctTempF(Ts(K), K, False)
                 Next K
                 ' Clearing the count here means Results(49) at the end holds only errors from
                 ' this single-point calculation.
-                ReportHelpers.Controls(UnitIndex).ACI_SetErrorsFound(0) 'this was needed because of the next line.
-                ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepPressures(MinBHPLoadStep)
-                ReportHelpers.Controls(UnitIndex).ACI_CalcSinglePoint(MinBHPLoadStep, False, False)
+                ReportHelpers.Controls(UnitIndex).ACI_SetErrorsFound(ErrorFlags.None) 'this was needed because of the next line.
+                ReportHelpers.Controls(UnitIndex).ACI_ImplementLoadStepPressures(MatchLoadStep)
+                ReportHelpers.Controls(UnitIndex).ACI_CalcSinglePoint(MatchLoadStep, False, False)
 
                 ' Power is rounded to 0.1 HP before conversion, so 1234.56 becomes 1234.6. The
                 ' flow on the next line is rounded to 0.01 MMscfd.
@@ -108,15 +107,15 @@ Partial Public Class MainForm
 
                 ' The returned array replaces the declared one. Element 0 is a unit value and each
                 ' stage then uses two elements, so six stages need indices 0 through 12.
-                SkipUnloaderRow2 = GetStageResults(UnitIndex)
-                ReportHelpers.Points(PointIndex).Results(4, UnitIndex) = SkipUnloaderRow2(0)
+                StageResults = GetStageResults(UnitIndex)
+                ReportHelpers.Points(PointIndex).Results(4, UnitIndex) = StageResults(0)
                 ReportHelpers.Points(PointIndex).Results(5, UnitIndex) = UnitConvertFuelRate.Convert(ReportHelpers.Controls(UnitIndex).EngineDataFuelRate, UnitConversion.UnitTypeEnum.TypeFlowRate, "MSCF/HR", ReportHelpers.Layout.FuelRateUnit)
                 ReportHelpers.Points(PointIndex).Results(6, UnitIndex) = ReportHelpers.Controls(UnitIndex).ACI_CurrentRPM
 
                 ' The step number is parsed from the start of the name. For example, "12: ..." is
                 ' cut to "12:", the colon is dropped and 12 is stored. CSng throws if the trimmed
                 ' first three characters, less any colon, are not a number.
-                LoadStepStr = ReportHelpers.Controls(UnitIndex).LoadStepName(MinBHPLoadStep)
+                LoadStepStr = ReportHelpers.Controls(UnitIndex).LoadStepName(MatchLoadStep)
                 LoadStepStr = Strings.Left(LoadStepStr, 3)
                 LoadStepStr = LoadStepStr.Trim
                 If Strings.Right(LoadStepStr, 1) = ":" Then LoadStepStr = Strings.Left(LoadStepStr, LoadStepStr.Length - 1)
@@ -125,57 +124,57 @@ Partial Public Class MainForm
                 With ReportHelpers.Controls(UnitIndex)
                     ' Subtracting AtmPress turns the stored pressure into gauge, which is rounded
                     ' to 0.01 before conversion from psiG.
-                    ReportHelpers.Points(PointIndex).Results(8, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(1, 127) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.PressureUnit)
-                    ReportHelpers.Points(PointIndex).Results(9, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(.NumberOfStages, 128) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.PressureUnit)
+                    ReportHelpers.Points(PointIndex).Results(8, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(1, StagesInfo.SuctionPress) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.PressureUnit)
+                    ReportHelpers.Points(PointIndex).Results(9, UnitIndex) = UnitConvertPressure.Convert(Int((.StageInfo(.NumberOfStages, StagesInfo.CylPress) - .AtmPress) * 100 + 0.5) / 100, UnitConversion.UnitTypeEnum.TypePressure, "psiG", ReportHelpers.Layout.PressureUnit)
 
-                    ReportHelpers.Points(PointIndex).Results(10, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
-                    ReportHelpers.Points(PointIndex).Results(11, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
-                    ReportHelpers.Points(PointIndex).Results(12, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
-                    ReportHelpers.Points(PointIndex).Results(13, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
-                    ReportHelpers.Points(PointIndex).Results(14, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
-                    ReportHelpers.Points(PointIndex).Results(15, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, 3) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(10, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, StagesInfo.SuctionTemp) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(11, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, StagesInfo.SuctionTemp) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(12, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, StagesInfo.SuctionTemp) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(13, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, StagesInfo.SuctionTemp) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(14, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, StagesInfo.SuctionTemp) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(15, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, StagesInfo.SuctionTemp) * 10) + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                     ReportHelpers.Points(PointIndex).Results(16, UnitIndex) = UnitConvertLoad.Convert(.ACI_FrameRatedBHP, UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
                     ReportHelpers.Points(PointIndex).Results(17, UnitIndex) = .RatedSpeed
 
                     ReportHelpers.Points(PointIndex).Results(18, UnitIndex) = UnitConvertLoad.Convert(Int(.ACI_FrameMaxAllowedBHP + 0.5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
                     ' The value is scaled by 100 and truncated, not rounded, to one decimal, so
                     ' 0.85437 becomes 85.4.
-                    ReportHelpers.Points(PointIndex).Results(19, UnitIndex) = Int(.RangeInfo(1, 8) * 1000) / 10
-                    ReportHelpers.Points(PointIndex).Results(20, UnitIndex) = .RangeInfo(1, 6)
-                    ReportHelpers.Points(PointIndex).Results(21, UnitIndex) = (Int(.StageInfo(1, 8) * 1000 + 0.5) / 1000)
-                    ReportHelpers.Points(PointIndex).Results(22, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(1), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                    ReportHelpers.Points(PointIndex).Results(23, UnitIndex) = SkipUnloaderRow2(2)
+                    ReportHelpers.Points(PointIndex).Results(19, UnitIndex) = Int(.RangeInfo(1, RangeType.CyPower) * 1000) / 10
+                    ReportHelpers.Points(PointIndex).Results(20, UnitIndex) = .RangeInfo(1, RangeType.RatedMaxSpd)
+                    ReportHelpers.Points(PointIndex).Results(21, UnitIndex) = (Int(.StageInfo(1, StagesInfo.CyPower) * 1000 + 0.5) / 1000)
+                    ReportHelpers.Points(PointIndex).Results(22, UnitIndex) = UnitConvertPressure.Convert(StageResults(1), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                    ReportHelpers.Points(PointIndex).Results(23, UnitIndex) = StageResults(2)
                     ' StageInfo column 23 is in Rankine. Subtracting 459.67 gives °F, rounded to
                     ' 0.1.
-                    ReportHelpers.Points(PointIndex).Results(24, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                    ReportHelpers.Points(PointIndex).Results(24, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(1, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
 
                     ' Each stage fills four slots: 21-24 for stage 1, up to 41-44 for stage 6.
                     ' Slots for stages beyond NumberOfStages get -2000000000 instead of a value.
                     If .NumberOfStages > 1 Then
-                        ReportHelpers.Points(PointIndex).Results(25, UnitIndex) = (Int(.StageInfo(2, 8) * 1000 + 0.5) / 1000)
-                        ReportHelpers.Points(PointIndex).Results(26, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(3), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                        ReportHelpers.Points(PointIndex).Results(27, UnitIndex) = SkipUnloaderRow2(4)
-                        ReportHelpers.Points(PointIndex).Results(28, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                        ReportHelpers.Points(PointIndex).Results(25, UnitIndex) = (Int(.StageInfo(2, StagesInfo.CyPower) * 1000 + 0.5) / 1000)
+                        ReportHelpers.Points(PointIndex).Results(26, UnitIndex) = UnitConvertPressure.Convert(StageResults(3), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                        ReportHelpers.Points(PointIndex).Results(27, UnitIndex) = StageResults(4)
+                        ReportHelpers.Points(PointIndex).Results(28, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(2, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                         If .NumberOfStages > 2 Then
-                            ReportHelpers.Points(PointIndex).Results(29, UnitIndex) = (Int(.StageInfo(3, 8) * 1000 + 0.5) / 1000)
-                            ReportHelpers.Points(PointIndex).Results(30, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                            ReportHelpers.Points(PointIndex).Results(31, UnitIndex) = SkipUnloaderRow2(6)
-                            ReportHelpers.Points(PointIndex).Results(32, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                            ReportHelpers.Points(PointIndex).Results(29, UnitIndex) = (Int(.StageInfo(3, StagesInfo.CyPower) * 1000 + 0.5) / 1000)
+                            ReportHelpers.Points(PointIndex).Results(30, UnitIndex) = UnitConvertPressure.Convert(StageResults(5), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                            ReportHelpers.Points(PointIndex).Results(31, UnitIndex) = StageResults(6)
+                            ReportHelpers.Points(PointIndex).Results(32, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(3, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                             If .NumberOfStages > 3 Then
-                                ReportHelpers.Points(PointIndex).Results(33, UnitIndex) = (Int(.StageInfo(4, 8) * 1000 + 0.5) / 1000)
-                                ReportHelpers.Points(PointIndex).Results(34, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(7), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                                ReportHelpers.Points(PointIndex).Results(35, UnitIndex) = SkipUnloaderRow2(8)
-                                ReportHelpers.Points(PointIndex).Results(36, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                                ReportHelpers.Points(PointIndex).Results(33, UnitIndex) = (Int(.StageInfo(4, StagesInfo.CyPower) * 1000 + 0.5) / 1000)
+                                ReportHelpers.Points(PointIndex).Results(34, UnitIndex) = UnitConvertPressure.Convert(StageResults(7), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                ReportHelpers.Points(PointIndex).Results(35, UnitIndex) = StageResults(8)
+                                ReportHelpers.Points(PointIndex).Results(36, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(4, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                 If .NumberOfStages > 4 Then
-                                    ReportHelpers.Points(PointIndex).Results(37, UnitIndex) = (Int(.StageInfo(5, 8) * 1000 + 0.5) / 1000)
-                                    ReportHelpers.Points(PointIndex).Results(38, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(9), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                                    ReportHelpers.Points(PointIndex).Results(39, UnitIndex) = SkipUnloaderRow2(10)
-                                    ReportHelpers.Points(PointIndex).Results(40, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                                    ReportHelpers.Points(PointIndex).Results(37, UnitIndex) = (Int(.StageInfo(5, StagesInfo.CyPower) * 1000 + 0.5) / 1000)
+                                    ReportHelpers.Points(PointIndex).Results(38, UnitIndex) = UnitConvertPressure.Convert(StageResults(9), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                    ReportHelpers.Points(PointIndex).Results(39, UnitIndex) = StageResults(10)
+                                    ReportHelpers.Points(PointIndex).Results(40, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(5, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                     If .NumberOfStages > 5 Then
-                                        ReportHelpers.Points(PointIndex).Results(41, UnitIndex) = (Int(.StageInfo(6, 8) * 1000 + 0.5) / 1000)
-                                        ReportHelpers.Points(PointIndex).Results(42, UnitIndex) = UnitConvertPressure.Convert(SkipUnloaderRow2(11), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                                        ReportHelpers.Points(PointIndex).Results(43, UnitIndex) = SkipUnloaderRow2(12)
-                                        ReportHelpers.Points(PointIndex).Results(44, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, 23) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
+                                        ReportHelpers.Points(PointIndex).Results(41, UnitIndex) = (Int(.StageInfo(6, StagesInfo.CyPower) * 1000 + 0.5) / 1000)
+                                        ReportHelpers.Points(PointIndex).Results(42, UnitIndex) = UnitConvertPressure.Convert(StageResults(11), UnitConversion.UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                        ReportHelpers.Points(PointIndex).Results(43, UnitIndex) = StageResults(12)
+                                        ReportHelpers.Points(PointIndex).Results(44, UnitIndex) = UnitConvertTemperature.Convert(Int((.StageInfo(6, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10, UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                     Else
                                         For K = 41 To 44
                                             ReportHelpers.Points(PointIndex).Results(K, UnitIndex) = -2000000000
