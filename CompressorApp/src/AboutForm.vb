@@ -1,6 +1,6 @@
 Public Class AboutForm
 
-    Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub AboutForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The publish date is the file's last write time, so copying or rebuilding it changes the
         ' shown date.
         Dim strExeFileLastModifiedDate As String = IO.File.GetLastWriteTime(System.Reflection.Assembly.GetExecutingAssembly.Location).ToShortDateString
@@ -18,7 +18,7 @@ Public Class AboutForm
     ''' <summary>
     ''' KeyPreview is set, so any key closes the form whichever control has focus.
     ''' </summary>
-    Private Sub frmAbout_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub AboutForm_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Me.Close()
     End Sub
 End Class

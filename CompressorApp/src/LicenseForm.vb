@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 
 Public Class LicenseForm
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LicenseForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtLegal.SelectionStart = 0
         txtLegal.SelectionLength = 0
         txtLegal.Select()

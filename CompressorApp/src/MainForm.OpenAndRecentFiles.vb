@@ -10,7 +10,7 @@ Partial Public Class MainForm
     ''' Handles all nine recent-folder items; the clicked item's Text is the folder the dialog opens
     ''' in. Nothing is reset or prompted until a file is chosen.
     ''' </summary>
-    Private Sub OpenFileMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles _
+    Private Sub OnRecentPlaceClick(ByVal sender As Object, ByVal e As EventArgs) Handles _
         mnuPlaces5.Click, mnuPlaces9.Click, mnuPlaces8.Click, mnuPlaces7.Click, mnuPlaces6.Click, mnuPlaces4.Click, mnuPlaces3.Click, mnuPlaces2.Click, _
         mnuPlaces1.Click
 

@@ -336,20 +336,20 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Menu (File)"
-    Private Sub OnFormLoad2(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImportExcel.Click
+    Private Sub OnImportExcelClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImportExcel.Click
 
     End Sub
 #End Region
 
 #Region "Tool Bar Buttons"
-    Private Sub BringWindowToFront(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImportHelp.Click
-        If Form3.Visible Then
-            ' Setting TopMost on and then off raises Form3 above other windows without leaving it
+    Private Sub ShowImportHelp(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImportHelp.Click
+        If ImportHelpForm.Visible Then
+            ' Setting TopMost on and then off raises the help window above other windows without leaving it
             ' pinned on top.
-            Form3.TopMost = True
-            Form3.TopMost = False
+            ImportHelpForm.TopMost = True
+            ImportHelpForm.TopMost = False
         Else
-            Form3.Show()
+            ImportHelpForm.Show()
         End If
     End Sub
 #End Region
@@ -443,7 +443,7 @@ Partial Public Class MainForm
 #End Region
 
 #Region "Points & Freq Lists Handling"
-    Private Sub OnListBoxMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ListBox1.MouseDoubleClick
+    Private Sub OnListBoxDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles ListBox1.MouseDoubleClick
         If ListBox1.SelectedIndex > -1 Then
             ' The list index is zero-based, and OpenUnitViewer is given a one-based number.
             OpenUnitViewer(ListBox1.SelectedIndex + 1)
@@ -466,7 +466,7 @@ Partial Public Class MainForm
         Return bmp
     End Function
 
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCaptureWindow.Click
+    Private Sub OnCaptureWindowClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCaptureWindow.Click
         CopyWindowToClipboard()
     End Sub
 

@@ -10,18 +10,18 @@ Partial Public Class MainForm
 
     Private Sub OnGenerateReportsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdMakeReports.Click
         Dim a As Integer
-        Dim b As New ACIMsgBox
-        Dim c As New PointReportForm
+        Dim msgBox As New ACIMsgBox
+        Dim reportForm As New PointReportForm
 
         TextBox1.SelectionStart = 0 : TextBox1.SelectionLength = 0 : TextBox1.Select()
         ' Index 10 and up selects the load-step calculation (see ProcessUnitFiles), which cannot
         ' run unless SpecifiedFlow is positive.
         If ReportHelpers.CalculationMethod >= 10 And ReportHelpers.SpecifiedFlow <= 0 Then
-            b.Display(ReportHelpers.Resources.GetString("sNoFlow"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
+            msgBox.Display(ReportHelpers.Resources.GetString("sNoFlow"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
         If ListBox1.Items.Count = 0 Then
-            b.Display(ReportHelpers.Resources.GetString("sNoUnits"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
+            msgBox.Display(ReportHelpers.Resources.GetString("sNoUnits"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
         ' PointCount ends as the number of the last grid row with a suction value, not a count of
@@ -48,7 +48,7 @@ Partial Public Class MainForm
             Next a
         End With
         If ReportHelpers.PointCount <= 0 Then
-            b.Display(ReportHelpers.Resources.GetString("sNoOpPoints"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
+            msgBox.Display(ReportHelpers.Resources.GetString("sNoOpPoints"), MsgBoxStyle.OkOnly, ReportHelpers.Resources.GetString("sMsgBoxTitle"), "", ReportHelpers.Resources.GetString("sOk"), "")
             Exit Sub
         End If
         ' DoEvents during processing still handles clicks, so the button and grid are disabled to
@@ -79,9 +79,9 @@ Partial Public Class MainForm
         Grid1.Enabled = True
         ' A cancelled run opens no report.
         If _cancelRequested = False Then
-            c.ShowDialog(Me)
+            reportForm.ShowDialog(Me)
         End If
-        c.Dispose()
+        reportForm.Dispose()
     End Sub
 
     Private Sub ProcessUnitFiles()

@@ -266,7 +266,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub OnOpenFileClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRecentFile1.Click, mnuRecentFile2.Click, mnuRecentFile3.Click, mnuRecentFile4.Click, mnuRecentFile5.Click, mnuRecentFile6.Click, mnuRecentFile7.Click, mnuRecentFile8.Click, mnuRecentFile9.Click
+    Private Sub OnRecentFileClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuRecentFile1.Click, mnuRecentFile2.Click, mnuRecentFile3.Click, mnuRecentFile4.Click, mnuRecentFile5.Click, mnuRecentFile6.Click, mnuRecentFile7.Click, mnuRecentFile8.Click, mnuRecentFile9.Click
 
         'Purpose - Open a file from the recently opened files list.
 

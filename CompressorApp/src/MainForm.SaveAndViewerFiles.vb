@@ -46,7 +46,7 @@ Partial Public Class MainForm
 
 #Region "ListBox Functions"
 
-    Private Sub OnListBoxSelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mnueRCMViewer.Click
+    Private Sub OnViewerMenuClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnueRCMViewer.Click
         If ListBox1.SelectedIndex > -1 Then
             ' List entries are 0-based while Units slots run 1 to 10.
             OpenUnitViewer(ListBox1.SelectedIndex + 1)
@@ -191,7 +191,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub OnSaveMultiServiceClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
+    Private Sub OnSaveAsClick(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
         Grid1.EndEdit()
 
         SaveFileDialog1.Filter = "eRCM MultiService File (*.epf2)|*.epf2"

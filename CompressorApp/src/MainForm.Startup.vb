@@ -92,7 +92,7 @@ Partial Public Class MainForm
 
         If mnuUpdates.Enabled Then AutomaticUpdater1.UpdateType = wyDay.Controls.UpdateType.Automatic
         Me.Opacity = 1
-        Form4.Close()
+        SplashForm.Close()
     End Sub
 
     Private Sub CopySampleFiles()

@@ -37,9 +37,9 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Displays a message box that contains the stored report text.
+    ''' Shows the base condition warnings that LoadViewerFiles gathered.
     ''' </summary>
-    Private Sub ShowReportText(ByVal sender As Object, ByVal e As EventArgs) Handles lblBaseConditions.Click
+    Private Sub ShowBaseConditionWarnings(ByVal sender As Object, ByVal e As EventArgs) Handles lblBaseConditions.Click
 
         Dim msgResult As New ACI_Message_Box.ACIMsgBox
         Call msgResult.Display(_accumulatedWarnings, vbOKOnly, "eRCM Points Report", "", ReportHelpers.Resources.GetString("sOk"), "")

@@ -71,7 +71,7 @@ Partial Public Class MainForm
         Me.Close()
     End Sub
 
-    Private Sub ShowPromptDialog(sender As Object, e As EventArgs) Handles mnuLegalInfo.Click
+    Private Sub ShowLegalInfo(sender As Object, e As EventArgs) Handles mnuLegalInfo.Click
         ' This is the shared default instance, and a modal dialog is hidden rather than disposed
         ' when it closes. These settings therefore stay in place for any later use of
         ' My.Forms.LicenseForm, which must set its own values.

@@ -30,7 +30,7 @@ Public Class HelpAndToolsTests
         Assert.False(CompressorApp.My.MyProject.Forms.LicenseForm.cmdReject.Visible)
 
         _main.mnuImportHelp.PerformClick()
-        Assert.True(CompressorApp.My.MyProject.Forms.Form3.Visible)
+        Assert.True(CompressorApp.My.MyProject.Forms.ImportHelpForm.Visible)
 
         _main.mnuCompressorResources.PerformClick()
         Dim resources = Application.OpenForms.OfType(Of Compressor_Resources.frmCompressorResourcesMain)().Single()

@@ -78,12 +78,12 @@ Public Class StartTests
         Registry.CurrentUser.CreateSubKey(KeyName).SetValue("LicenseAccept", "")
         Dim answers = AnswerDialogs()
         Dim main As New MainForm
-        CompressorApp.My.MyProject.Forms.Form4.Show()
+        CompressorApp.My.MyProject.Forms.SplashForm.Show()
         main.Show()
         Application.DoEvents()
 
         Assert.Equal("1", Registry.CurrentUser.OpenSubKey(KeyName).GetValue("LicenseAccept"))
-        Assert.False(CompressorApp.My.MyProject.Forms.Form4.Visible)
+        Assert.False(CompressorApp.My.MyProject.Forms.SplashForm.Visible)
         Assert.Equal(1.0, main.Opacity)
         Assert.Equal(10, main.ListBox1.Items.Count)
         Assert.Equal(10000, main.Grid1.RowCount)

@@ -16,8 +16,8 @@ Namespace My
 
         Protected Overrides Sub OnCreateMainForm()
             ' The splash is shown on this thread so that MainForm's load can close it.
-            Global.CompressorApp.Form4.Show()
-            Global.CompressorApp.Form4.Refresh()
+            Global.CompressorApp.SplashForm.Show()
+            Global.CompressorApp.SplashForm.Refresh()
             Me.MainForm = Global.CompressorApp.MainForm
         End Sub
 

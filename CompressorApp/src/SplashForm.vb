@@ -1,5 +1,5 @@
 ''' <summary>The splash window shown while the main window loads; MainForm closes it.</summary>
-Public Class Form4
+Public Class SplashForm
     Inherits System.Windows.Forms.Form
 
     Public Sub New()

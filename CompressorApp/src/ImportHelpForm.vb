@@ -1,5 +1,5 @@
 ''' <summary>The Import help window: the import example picture.</summary>
-Public Class Form3
+Public Class ImportHelpForm
     Inherits System.Windows.Forms.Form
 
     Public Sub New()
