@@ -2,7 +2,7 @@ Imports System.IO
 Imports Microsoft.Win32
 Imports CompressorApp
 
-' Job 8: the help and tool menus, followed through the main window.
+' The help and tool menus, followed through the main window.
 Public Class HelpAndToolsTests
     Implements IDisposable
 

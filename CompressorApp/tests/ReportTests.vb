@@ -50,7 +50,7 @@ Public Class ReportTests
         _answers.Dispose()
     End Sub
 
-    ' Job 5: every point against every unit through the kernels, shown by the report window; a
+    ' Every point against every unit through the kernels, shown by the report window; a
     ' unit of four stages gets its fourth stage's results.
     <Fact>
     Public Sub ReportOnThreeUnitsAndThreePointsComesFromTheKernels()
@@ -77,7 +77,7 @@ Public Class ReportTests
         Assert.Equal(Format(ReportHelpers.Points(1).Results(2, 2), "#####0.000"), shown(1, 3))
     End Sub
 
-    ' Job 4: a specified flow finds the speed at which the unit gives it.
+    ' A specified flow finds the speed at which the unit gives it.
     <Fact>
     Public Sub SpecifiedFlowReportMeetsTheFlow()
         ConfigureStation(Sample("Unit #2.rvf"))
@@ -92,7 +92,7 @@ Public Class ReportTests
         Assert.True(CSng(ReportHelpers.Points(1).Results(6, 1)) < CSng(ReportHelpers.Points(1).Results(20, 1)))
     End Sub
 
-    ' Job 7: a legacy .epf project loads its base conditions, unit files and points, in the default
+    ' A legacy .epf project loads its base conditions, unit files and points, in the default
     ' display units.
     <Fact>
     Public Sub LegacyProjectLoads()
@@ -115,7 +115,7 @@ Public Class ReportTests
         Assert.True(ReportHelpers.Controls(1).SuccessfulFileLoad)
     End Sub
 
-    ' Job 7: a project saved through Save As, to a path as this machine gives it, opens again in a
+    ' A project saved through Save As, to a path as this machine gives it, opens again in a
     ' new main window from the recent list with the same grid, display units, unit files and method.
     <Fact>
     Public Sub SaveThenOpenGivesTheSameProject()
@@ -174,7 +174,7 @@ Public Class ReportTests
         Assert.True(Said("sFileFindError"))
     End Sub
 
-    ' Job 6: a new pressure unit converts the grid's pressure columns and their headers.
+    ' A new pressure unit converts the grid's pressure columns and their headers.
     <Fact>
     Public Sub UnitChangeConvertsTheGrid()
         EnterPoint(0, "60", "450", "80")
@@ -184,8 +184,8 @@ Public Class ReportTests
         Assert.Equal("80", CStr(_main.Grid1(3, 0).Value))
     End Sub
 
-    ' Job 3: a row pasted from a spreadsheet, which ends in a line break, fills only its own row,
-    ' in the points grid and in the station's unit grid (job 2).
+    ' A row pasted from a spreadsheet, which ends in a line break, fills only its own row,
+    ' in the points grid and in the station's unit grid.
     <Fact>
     Public Sub PastedRowFillsOnlyItsOwnRow()
         EnterPoint(1, "55", "400")
@@ -201,7 +201,7 @@ Public Class ReportTests
         Assert.Equal("Model #2", ReportHelpers.Layout.Units(2).ModelName)
     End Sub
 
-    ' Job 3: Remove Empty Rows closes the gaps between points, and the project saved after it opens
+    ' Remove Empty Rows closes the gaps between points, and the project saved after it opens
     ' again with the same points.
     <Fact>
     Public Sub RemovingEmptyRowsKeepsTheProjectReadable()

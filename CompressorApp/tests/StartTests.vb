@@ -71,7 +71,7 @@ Public Class StartTests
         Return main
     End Function
 
-    ' Job 1: the first start shows the licence agreement; Accept stores LicenseAccept and the main
+    ' The first start shows the licence agreement; Accept stores LicenseAccept and the main
     ' window loads with ten kernels, the unit list and the grid, and closes the splash.
     <Fact>
     Public Sub FirstStartAcceptsLicenceAndLoadsMainWindow()

@@ -14,7 +14,7 @@ public class KernelTests
         return kernel;
     }
 
-    // Job 9: the licence is refused, and the gates of the first commit hold.
+    // The licence is refused, and the licence gates hold.
     [Fact]
     public void LicenceIsRefusedAndGatesHold()
     {
@@ -31,7 +31,7 @@ public class KernelTests
         kernel.EnableAllLoadSteps();
     }
 
-    // Job 10: a unit file loads with its notes, version and user; another file does not.
+    // A unit file loads with its notes, version and user; another file does not.
     [Fact]
     public void UnitFileLoadsAndOtherFilesAreRefused()
     {
@@ -52,7 +52,7 @@ public class KernelTests
         Assert.False(kernel.SuccessfulFileLoad);
     }
 
-    // Job 11: the current step's load and flow come from the operating point.
+    // The current step's load and flow come from the operating point.
     [Fact]
     public void OperatingPointGivesLoadAndFlowOfCurrentStep()
     {
@@ -79,7 +79,7 @@ public class KernelTests
         Assert.NotEqual(0UL, kernel.ErrorArray64(1) & 0x1);
     }
 
-    // Job 12: the selection mode is kept; without VVPs none is present.
+    // The selection mode is kept; without VVPs none is present.
     [Fact]
     public void LoadStepModeAndVVP()
     {
@@ -92,7 +92,7 @@ public class KernelTests
         Assert.Equal(0.0, kernel.GetVVPpercent(1));
     }
 
-    // Job 13: in sequence the next steps are the neighbours; min and max steps and the start-up step.
+    // In sequence the next steps are the neighbours; min and max steps and the start-up step.
     [Fact]
     public void NextLoadStepsInSequence()
     {
@@ -112,7 +112,7 @@ public class KernelTests
         Assert.Equal(2, kernel.NextLoadStepUp());
     }
 
-    // Job 13, special VVCP mode: each neighbour is judged by its own load change. At step 4 the
+    // Special VVCP mode: each neighbour is judged by its own load change. At step 4 the
     // step up changes the load by 10 % of the rating and the step down by 8 %, against 9 % allowed.
     // A missing unit file then leaves the loaded unit answering a new torque limit.
     [Fact]
