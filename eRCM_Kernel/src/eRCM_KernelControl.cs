@@ -177,8 +177,7 @@ namespace eRCM_Kernel
 
         private void SetInPLCModeItems([MarshalAs(UnmanagedType.U1)] bool IsInPLCMode)
         {
-            bool flag = true;
-            if (IsInPLCMode == flag)
+            if (IsInPLCMode)
             {
                 this.InPLCMode = true;
                 Module1.PLCTolerance = 1.0;
@@ -332,15 +331,13 @@ namespace eRCM_Kernel
                 {
                     if (this.classMainObj.st2Pd > 0.0)
                     {
-                        double currPs = this.CurrPs;
-                        if (this.classMainObj.st2Pd < currPs)
+                        if (this.classMainObj.st2Pd < this.CurrPs)
                         {
-                            this.classMainObj.st2Pd = currPs;
+                            this.classMainObj.st2Pd = this.CurrPs;
                         }
-                        double currPd = this.CurrPd;
-                        if (this.classMainObj.st2Pd > currPd)
+                        if (this.classMainObj.st2Pd > this.CurrPd)
                         {
-                            this.classMainObj.st2Pd = currPd;
+                            this.classMainObj.st2Pd = this.CurrPd;
                         }
                     }
                 }
@@ -507,8 +504,7 @@ namespace eRCM_Kernel
                         this.FileLoaded = true;
                         if (this.classMainObj.UnitConfigType == 2)
                         {
-                            int num2 = this.classMainObj.lNcylinder;
-                            for (int k = 1; k <= num2; k = k + 1)
+                            for (int k = 1; k <= this.classMainObj.lNcylinder; k = k + 1)
                             {
                                 if ((this.classMainObj.hedHedRods[k].hedMaxLoad > 0.0) || (this.classMainObj.hedHedRods[k].hedTemperatue > 0.0))
                                 {
@@ -577,23 +573,20 @@ namespace eRCM_Kernel
             }
             set
             {
-                double currentTorque = value * 0.01;
-                this.CurrTorque = currentTorque;
+                this.CurrTorque = value * 0.01;
                 if (this.FileLoaded)
                 {
-                    if (currentTorque == 0.0)
+                    if (this.CurrTorque == 0.0)
                     {
                         this.CurrTorque = 1.0;
                     }
-                    double num2 = this.classMainObj.hMinLoad;
-                    if (this.CurrTorque < num2)
+                    if (this.CurrTorque < this.classMainObj.hMinLoad)
                     {
-                        this.CurrTorque = num2;
+                        this.CurrTorque = this.classMainObj.hMinLoad;
                     }
-                    double num = this.classMainObj.hMaxLoad1;
-                    if (this.CurrTorque > num)
+                    if (this.CurrTorque > this.classMainObj.hMaxLoad1)
                     {
-                        this.CurrTorque = num;
+                        this.CurrTorque = this.classMainObj.hMaxLoad1;
                     }
                     this.classMainObj.frHTHP = this.CurrTorque;
                     this.classMainObj.LoadwithFric = Module1.RodTHPCalc(this.classKernelObj, this.classMainObj.BrakeHP);
@@ -642,9 +635,8 @@ namespace eRCM_Kernel
                     {
                         value = 100.0;
                     }
-                    double[] currVVPpercents = this.CurrVVPpercents;
-                    currVVPpercents[WhichVVP] = value;
-                    main.cyl[WhichVVP].VVPcurtail = currVVPpercents[WhichVVP] * 0.01;
+                    this.CurrVVPpercents[WhichVVP] = value;
+                    main.cyl[WhichVVP].VVPcurtail = this.CurrVVPpercents[WhichVVP] * 0.01;
                 }
             }
         }
@@ -654,8 +646,7 @@ namespace eRCM_Kernel
         {
             if (((WhichCylinder >= 1) && (WhichCylinder <= this.classMainObj.VVPnum)))
             {
-                classMain main = this.classMainObj;
-                return (main.cyl[WhichCylinder].cylVVPType != 0);
+                return (this.classMainObj.cyl[WhichCylinder].cylVVPType != 0);
             }
             return false;
         }
@@ -711,9 +702,8 @@ namespace eRCM_Kernel
                 return 0.0;
             }
             classMain main = this.classMainObj;
-            int val = main.lmaxnos;
-            int idx = WhichLoadStep;
-            WhichLoadStep = (idx <= val) ? idx : val;
+            int lmaxnos = main.lmaxnos;
+            WhichLoadStep = (WhichLoadStep <= lmaxnos) ? WhichLoadStep : lmaxnos;
             WhichLoadStep = (WhichLoadStep >= 1) ? WhichLoadStep : 1;
             return main.LSLoad[WhichLoadStep];
         }
@@ -726,8 +716,7 @@ namespace eRCM_Kernel
             }
             classMain main = this.classMainObj;
             int lmaxnos = main.lmaxnos;
-            int idx = WhichLoadStep;
-            WhichLoadStep = (idx <= lmaxnos) ? idx : lmaxnos;
+            WhichLoadStep = (WhichLoadStep <= lmaxnos) ? WhichLoadStep : lmaxnos;
             WhichLoadStep = (WhichLoadStep >= 1) ? WhichLoadStep : 1;
             return main.LSFlow[WhichLoadStep];
         }
@@ -741,8 +730,7 @@ namespace eRCM_Kernel
             uint num2 = 0;
             classMain main = this.classMainObj;
             int lmaxnos = main.lmaxnos;
-            int idx = WhichLoadStep;
-            WhichLoadStep = (idx <= lmaxnos) ? idx : lmaxnos;
+            WhichLoadStep = (WhichLoadStep <= lmaxnos) ? WhichLoadStep : lmaxnos;
             WhichLoadStep = (WhichLoadStep >= 1) ? WhichLoadStep : 1;
             ulong num = (ulong)main.LSErrorFlags[WhichLoadStep];
             if (((num >= 0x1000000L) && this.InPLCMode))
@@ -812,8 +800,7 @@ namespace eRCM_Kernel
         {
             classMain main = this.classMainObj;
             int lmaxnos = main.lmaxnos;
-            int idx = WhichLoadStep;
-            WhichLoadStep = (idx <= lmaxnos) ? idx : lmaxnos;
+            WhichLoadStep = (WhichLoadStep <= lmaxnos) ? WhichLoadStep : lmaxnos;
             WhichLoadStep = (WhichLoadStep >= 1) ? WhichLoadStep : 1;
             return (ulong)main.LSErrorFlags[WhichLoadStep];
         }
