@@ -1,12 +1,11 @@
 Partial Module ReportHelpers
-    'Parent Screen Settings
     Public Const MaxUnits As Integer = 10
     ''' <summary>
     ''' VB declares the upper bound, so these arrays hold MaxUnits + 1 = 11 entries, indexed 0 to
     ''' 10.
     ''' </summary>
-    Public Controls(CompressorApp.ReportHelpers.MaxUnits) As eRCM_Kernel.eRCM_KernelControl
-    Public UnitCalculated(CompressorApp.ReportHelpers.MaxUnits) As Boolean
+    Public Controls(MaxUnits) As eRCM_Kernel.eRCM_KernelControl
+    Public UnitCalculated(MaxUnits) As Boolean
     Public DataChanged As Boolean
     Public ReportPath As String
     Public ProjectPath As String
