@@ -12,8 +12,8 @@ Partial Public Class MainForm
         Dim CurLoadStep As String
         Dim idx As Integer
         Dim opLoadStep As Integer
-        Dim efficiencies(12) As Single
-        Dim unitBHP As Single
+        Dim stageResults(12) As Single
+        Dim bestValue As Single
         Dim optLoadStep As Integer
         Dim optSpeed As Single
 
@@ -21,7 +21,7 @@ Partial Public Class MainForm
         ' Holds the best flow or the best power found so far, depending on the mode. Any
         ' accepted result beats -1, so -1 after the loop means no speed gave a usable load
         ' step. That includes a CalculationMethod other than 1 or 2.
-        unitBHP = -1
+        bestValue = -1
         optLoadStep = 0
         optSpeed = 0
 
@@ -86,19 +86,19 @@ Partial Public Class MainForm
                     ReportHelpers.Controls(unitIndex).ACI_CalcSinglePoint(opLoadStep, False, False)
 
                     'if maximizing flow
-                    If (ReportHelpers.CalculationMethod = 2) And (ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitFlow > unitBHP) Then
-                        unitBHP = ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitFlow
+                    If (ReportHelpers.CalculationMethod = 2) And (ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitFlow > bestValue) Then
+                        bestValue = ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitFlow
                         optLoadStep = opLoadStep
                         optSpeed = spd
-                    ElseIf (ReportHelpers.CalculationMethod = 1) And (ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitBHP > unitBHP) Then
-                        unitBHP = ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitBHP
+                    ElseIf (ReportHelpers.CalculationMethod = 1) And (ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitBHP > bestValue) Then
+                        bestValue = ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitBHP
                         optLoadStep = opLoadStep
                         optSpeed = spd
                     End If
                 End If
 
             Next
-            If unitBHP = -1 Then
+            If bestValue = -1 Then
                 ReportHelpers.Points(fileIndex).Results(49, unitIndex) = -1 'no solution - mark a bad point
                 ' -2000000000 marks every column 1 to 48 as having no value.
                 For idx = 1 To 48
@@ -130,9 +130,9 @@ Partial Public Class MainForm
             ReportHelpers.Points(fileIndex).Results(3, unitIndex) = Int((UnitConvertLoad.Convert(ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitBHP, UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit) / UnitConvertLoad.Convert(ReportHelpers.Controls(unitIndex).ACI_SinglePointUnitFlow, UnitTypeEnum.TypeFlowRate, "MMscfd", ReportHelpers.Layout.FlowUnit)) * 100 + 0.5) / 100
             ' Index 0 goes to column 4. Stage n uses indices 2n-1 and 2n, so stage 3 reads 5
             ' and 6.
-            efficiencies = GetStageResults(unitIndex)
+            stageResults = GetStageResults(unitIndex)
 
-            ReportHelpers.Points(fileIndex).Results(4, unitIndex) = efficiencies(0)
+            ReportHelpers.Points(fileIndex).Results(4, unitIndex) = stageResults(0)
             ReportHelpers.Points(fileIndex).Results(5, unitIndex) = UnitConvertFuelRate.Convert(ReportHelpers.Controls(unitIndex).EngineDataFuelRate, UnitTypeEnum.TypeFlowRate, "MSCF/HR", ReportHelpers.Layout.FuelRateUnit)
             ReportHelpers.Points(fileIndex).Results(6, unitIndex) = ReportHelpers.Controls(unitIndex).ACI_CurrentRPM
 
@@ -169,36 +169,36 @@ Partial Public Class MainForm
                 ReportHelpers.Points(fileIndex).Results(20, unitIndex) = .RangeInfo(1, RangeType.RatedMaxSpd)
                 ' Rounds half up to three decimals.
                 ReportHelpers.Points(fileIndex).Results(21, unitIndex) = Int(.StageInfo(1, StagesInfo.CyPower) * 1000 + 0.5) / 1000
-                ReportHelpers.Points(fileIndex).Results(22, unitIndex) = UnitConvertPressure.Convert(efficiencies(1), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                ReportHelpers.Points(fileIndex).Results(23, unitIndex) = efficiencies(2)
+                ReportHelpers.Points(fileIndex).Results(22, unitIndex) = UnitConvertPressure.Convert(stageResults(1), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                ReportHelpers.Points(fileIndex).Results(23, unitIndex) = stageResults(2)
                 ReportHelpers.Points(fileIndex).Results(24, unitIndex) = UnitConvertTemperature.Convert((Int((.StageInfo(1, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10), UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                 ' Each stage fills four columns: stage n uses 21 + 4(n-1) through 24 + 4(n-1).
                 ' Columns for stages the unit lacks, up to 44, get the -2000000000 marker. For
                 ' example, a two-stage unit blanks 29 to 44.
                 If .NumberOfStages > 1 Then
                     ReportHelpers.Points(fileIndex).Results(25, unitIndex) = Int(.StageInfo(2, StagesInfo.CyPower) * 1000 + 0.5) / 1000
-                    ReportHelpers.Points(fileIndex).Results(26, unitIndex) = UnitConvertPressure.Convert(efficiencies(3), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                    ReportHelpers.Points(fileIndex).Results(27, unitIndex) = efficiencies(4)
+                    ReportHelpers.Points(fileIndex).Results(26, unitIndex) = UnitConvertPressure.Convert(stageResults(3), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                    ReportHelpers.Points(fileIndex).Results(27, unitIndex) = stageResults(4)
                     ReportHelpers.Points(fileIndex).Results(28, unitIndex) = UnitConvertTemperature.Convert((Int((.StageInfo(2, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10), UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                     If .NumberOfStages > 2 Then
                         ReportHelpers.Points(fileIndex).Results(29, unitIndex) = Int(.StageInfo(3, StagesInfo.CyPower) * 1000 + 0.5) / 1000
-                        ReportHelpers.Points(fileIndex).Results(30, unitIndex) = UnitConvertPressure.Convert(efficiencies(5), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                        ReportHelpers.Points(fileIndex).Results(31, unitIndex) = efficiencies(6)
+                        ReportHelpers.Points(fileIndex).Results(30, unitIndex) = UnitConvertPressure.Convert(stageResults(5), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                        ReportHelpers.Points(fileIndex).Results(31, unitIndex) = stageResults(6)
                         ReportHelpers.Points(fileIndex).Results(32, unitIndex) = UnitConvertTemperature.Convert((Int((.StageInfo(3, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10), UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                         If .NumberOfStages > 3 Then
                             ReportHelpers.Points(fileIndex).Results(33, unitIndex) = Int(.StageInfo(4, StagesInfo.CyPower) * 1000 + 0.5) / 1000
-                            ReportHelpers.Points(fileIndex).Results(34, unitIndex) = UnitConvertPressure.Convert(efficiencies(7), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                            ReportHelpers.Points(fileIndex).Results(35, unitIndex) = efficiencies(8)
+                            ReportHelpers.Points(fileIndex).Results(34, unitIndex) = UnitConvertPressure.Convert(stageResults(7), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                            ReportHelpers.Points(fileIndex).Results(35, unitIndex) = stageResults(8)
                             ReportHelpers.Points(fileIndex).Results(36, unitIndex) = UnitConvertTemperature.Convert((Int((.StageInfo(4, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10), UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                             If .NumberOfStages > 4 Then
                                 ReportHelpers.Points(fileIndex).Results(37, unitIndex) = Int(.StageInfo(5, StagesInfo.CyPower) * 1000 + 0.5) / 1000
-                                ReportHelpers.Points(fileIndex).Results(38, unitIndex) = UnitConvertPressure.Convert(efficiencies(9), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                                ReportHelpers.Points(fileIndex).Results(39, unitIndex) = efficiencies(10)
+                                ReportHelpers.Points(fileIndex).Results(38, unitIndex) = UnitConvertPressure.Convert(stageResults(9), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                ReportHelpers.Points(fileIndex).Results(39, unitIndex) = stageResults(10)
                                 ReportHelpers.Points(fileIndex).Results(40, unitIndex) = UnitConvertTemperature.Convert((Int((.StageInfo(5, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10), UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                 If .NumberOfStages > 5 Then
                                     ReportHelpers.Points(fileIndex).Results(41, unitIndex) = Int(.StageInfo(6, StagesInfo.CyPower) * 1000 + 0.5) / 1000
-                                    ReportHelpers.Points(fileIndex).Results(42, unitIndex) = UnitConvertPressure.Convert(efficiencies(11), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
-                                    ReportHelpers.Points(fileIndex).Results(43, unitIndex) = efficiencies(12)
+                                    ReportHelpers.Points(fileIndex).Results(42, unitIndex) = UnitConvertPressure.Convert(stageResults(11), UnitTypeEnum.TypePower, "HP", ReportHelpers.Layout.PowerUnit)
+                                    ReportHelpers.Points(fileIndex).Results(43, unitIndex) = stageResults(12)
                                     ReportHelpers.Points(fileIndex).Results(44, unitIndex) = UnitConvertTemperature.Convert((Int((.StageInfo(6, StagesInfo.DischargeTemp) - 459.67) * 10 + 0.5) / 10), UnitTypeEnum.TypeTemperature, "deg F", ReportHelpers.Layout.TemperatureUnit)
                                 Else
                                     For idx = 41 To 44
